@@ -44,7 +44,7 @@ Public Class cls_DBaseFunc
     ''' </summary>
     Public Shared Function AppPath() As String
         Return Path.GetDirectoryName( _
-            Assembly.GetExecutingAssembly.GetName.CodeBase.ToString _
+            Assembly.GetExecutingAssembly.Location _
         )
     End Function
 

@@ -396,7 +396,7 @@ Public Class frm_Categories
 
         ' This local instance reads from the S2GHelp texts and hides the shared
         ' int_pW_LanguageText inside this method.
-        Dim int_pW_LanguageText As New Shop2Go.int_pW_LanguageText("S2GHelp")
+        Dim int_pW_LanguageText As New Global.int_pW_LanguageText("S2GHelp")
         Dim strItem As String
         Dim row As Resco.Controls.Row
         Dim strParts() As String

@@ -401,7 +401,7 @@ Public Class frm_Import
 
         Dim rowHelp As Row
         Dim HelpInf() As String
-        Dim HelpMap As New Shop2Go.int_pW_LanguageText("S2GHelp")
+        Dim HelpMap As New Global.int_pW_LanguageText("S2GHelp")
 
         Dim strHelpKeys() As String = {"Help_frmImport1", "Help_frmImport2", _
             "Help_cmdSave", "Help_cmdCancel", "Help_cmdHelp"}

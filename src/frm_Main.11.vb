@@ -1,7 +1,7 @@
 Imports System.Data.Common
 Imports System.Data.SqlServerCe
 Imports Microsoft.WindowsCE.Forms
-Imports Shop2Go.int_pW_LanguageText
+Imports int_pW_LanguageText
 Imports OpenNETCF.Threading
 Imports System.Runtime.InteropServices
 Imports Resco.Controls

@@ -17,25 +17,6 @@ Imports pocketWorks.int.ColorSelector
 Partial Public Class frm_Main
     Inherits System.Windows.Forms.Form
 
-#Region "Vars"
-    Private wkMenuIndex As MenuType
-
-    Private wkCurrSection As Sections
-
-    Private swDetailView As Boolean     'Detailed List ==> True
-    Private swListLoaded As Boolean
-
-    Public swCurrListID As String
-
-    Friend WithEvents advL_MenuSys As Resco.Controls.AdvancedList
-    Friend WithEvents lstimg24 As System.Windows.Forms.ImageList
-    Friend WithEvents ladvCart As Resco.Controls.AdvancedList
-    Friend WithEvents cmdDetailView As OpenNETCF.Windows.Forms.ButtonEx
-    Friend WithEvents pnlTList As System.Windows.Forms.Panel
-    Friend WithEvents pnlImport As System.Windows.Forms.Panel
-
-#End Region
-
 #Region "New Code 7/03"
     Private Sub cmdMarkets_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMarkets.Click
 

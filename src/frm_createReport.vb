@@ -477,7 +477,7 @@ Partial Public Class frm_createReport
         Dim helpTextRow As Row
         ' Help texts come from the S2GHelp text set, not from the set used for labels on this
         ' form.
-        Dim languageText As New Shop2go.int_pW_LanguageText("S2GHelp")
+        Dim languageText As New Global.int_pW_LanguageText("S2GHelp")
         Dim arrHelpTexts(1) As String
         Dim Separator() As Char = {Chr(124)}
 

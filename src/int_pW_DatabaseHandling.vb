@@ -99,8 +99,9 @@ Public Class int_pW_DatabaseHandling
     End Function
 
     Private Function getFoldCTime() As Date
-        Dim dirInfo As New System.IO.DirectoryInfo(AppPath())
-        Return dirInfo.CreationTime
+        ' The install time: on Linux a folder's creation time moves whenever a file in it is
+        ' added or removed, so the time the program file was written stands in for it.
+        Return System.IO.File.GetLastWriteTime(System.Reflection.Assembly.GetExecutingAssembly.Location)
     End Function
 
     Private Function getdbCTime() As Date

@@ -30,7 +30,7 @@ Public Class int_pW_Import
         Me.conDatabase = ActiveConnection
     End Sub
     Public Function AppPath() As String
-        Return IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString)
+        Return IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 
     ''' <summary>

@@ -1,6 +1,8 @@
 Imports System.Xml
 Imports System.IO
 
+Namespace Global
+
 Public Class int_pW_LanguageText
     Private dsetData As DataSet
     Private strFileName As String
@@ -46,6 +48,8 @@ Public Class int_pW_LanguageText
     End Function
 
     Private Shared Function AppPath() As String
-        Return IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString)
+        Return IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
     End Function
 End Class
+
+End Namespace

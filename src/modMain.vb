@@ -55,10 +55,11 @@ Module modMain
 
 #End Region
 
-    Public frmMain As frmMain
+    Public frmMain As frm_Main
 
     Public Sub Main()
-        Application.Run(New frmMain())
+        frmMain = New frm_Main()
+        Application.Run(frmMain)
     End Sub
 
     Public Function CallHelp(Optional ByVal Topic As String = "Main_Contents") As Boolean
@@ -144,5 +145,93 @@ Module modMain
     Public swFirstRun As Boolean = False
 
     Public clsDBaseHelp As New dialog_it_dll.clsDBaseFunctions
+
+#Region "Globals"
+    Public DBaseHandling As int_pW_DatabaseHandling
+    Public int_pW_LanguageText As int_pW_LanguageText
+    ''' <summary>True lets the database class reopen the connection whenever it gets closed.</summary>
+    Public swDBEventEnabled As Boolean = False
+    Public iDaysLeft As Integer
+    Public intDecimal As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+    Public intCurrency As String = Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol
+    ' Settings of the tblConfigs row: fldWithMoney, fldAdd1, fldAdd3 and fldDesktop.
+    Public WithMoney As Boolean = True
+    Public PlaySound As Boolean
+    Public InclCatHeader As Boolean = True
+    Public swDesktop As Boolean
+    Public wkBackColor, wkMenuBackColor, wkButtonColor, wkTabBackColor, wkTabHeadColor, wkTabSelColor As Color
+
+    Public Enum tbarType
+        dialog
+        choice
+        listcontent
+    End Enum
+
+    Public Enum Soundtype
+        MenuSelect
+    End Enum
+
+    Public ReadOnly Property intConDatabase() As System.Data.SqlServerCe.SqlCeConnection
+        Get
+            Return DBaseHandling.conDatabase
+        End Get
+    End Property
+
+    Public Function AppPath() As String
+        Return IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+    End Function
+
+    Public Function GetVersion() As String
+        Return System.Reflection.Assembly.GetExecutingAssembly.FullName.Split(","c)(1)
+    End Function
+
+    Public Sub PlayMenuSound(ByVal Sound As Soundtype)
+        If PlaySound Then System.Media.SystemSounds.Beep.Play()
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds the toolbar: dialog gives OK, Cancel, Help; choice gives Back, New, Help, Refresh;
+    ''' listcontent gives Back, Expand, Help. The image index of each button is its position.
+    ''' Help is a push button whose Pushed state the forms set themselves.
+    ''' </summary>
+    Public Sub MakeToolbar(ByVal tb As ToolBar, ByVal Type As tbarType)
+        Dim TextIDs() As String
+        Select Case Type
+            Case tbarType.dialog
+                TextIDs = New String() {"tbar_OK", "tbar_Cancel", "tbar_Help"}
+            Case tbarType.choice
+                TextIDs = New String() {"tbar_Back", "tbar_New", "tbar_Help", "tbar_Refresh"}
+            Case Else
+                TextIDs = New String() {"tbar_Back", "tbar_Expand", "tbar_Help"}
+        End Select
+        tb.Buttons.Clear()
+        tb.Dock = DockStyle.Bottom
+        tb.TextAlign = ToolBarTextAlign.Right
+        For i As Integer = 0 To TextIDs.Length - 1
+            Dim tbButton As New ToolBarButton(int_pW_LanguageText.getMessage(TextIDs(i)))
+            tbButton.ImageIndex = i
+            tb.Buttons.Add(tbButton)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Reads the colours stored in tblConfigs.fldAdd2 (six ARGB values); an empty field gives the
+    ''' default colours.
+    ''' </summary>
+    Public Sub LoadColors()
+        Dim cmdSelect As New System.Data.SqlServerCe.SqlCeCommand("SELECT fldAdd2 FROM tblConfigs WHERE fldID = 0", intConDatabase)
+        Dim strColors() As String = Convert.ToString(cmdSelect.ExecuteScalar()).Split(";"c)
+        cmdSelect.Dispose()
+        If strColors.Length < 6 Then
+            strColors = New String() {Color.SeaShell.ToArgb, Color.PeachPuff.ToArgb, Color.PeachPuff.ToArgb, Color.SeaShell.ToArgb, Color.PeachPuff.ToArgb, Color.LightSteelBlue.ToArgb}
+        End If
+        wkBackColor = Color.FromArgb(CInt(strColors(0)))
+        wkMenuBackColor = Color.FromArgb(CInt(strColors(1)))
+        wkButtonColor = Color.FromArgb(CInt(strColors(2)))
+        wkTabBackColor = Color.FromArgb(CInt(strColors(3)))
+        wkTabHeadColor = Color.FromArgb(CInt(strColors(4)))
+        wkTabSelColor = Color.FromArgb(CInt(strColors(5)))
+    End Sub
+#End Region
 
 End Module
