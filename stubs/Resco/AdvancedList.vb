@@ -19,8 +19,8 @@ Namespace Resco.Controls
         MiddleRight = 6
     End Enum
 
-    ' A tap selects the row (FullRow and the designers' value 2), toggles it (SelectDeselect), or
-    ' toggles it while other rows stay selected (Multi, MultipleRows).
+    ' A tap selects the row (FullRow, the default), toggles it (SelectDeselect), or toggles it
+    ' while other rows stay selected (Multi, MultipleRows).
     Public Enum SelectionMode
         SelectDeselect = 1
         FullRow = 2
@@ -55,10 +55,6 @@ Namespace Resco.Controls
         Public ReadOnly Property CellSource As New CellSource
 
         Friend MustOverride Sub Draw(g As Graphics, r As Rectangle, value As Object, list As AdvancedList)
-
-        Friend Function Place(size As Size, r As Rectangle) As Rectangle
-            Return New Rectangle(r.X + (r.Width - size.Width) * (Alignment And 3) \ 2, r.Y + (r.Height - size.Height) * (Alignment >> 2) \ 2, size.Width, size.Height)
-        End Function
     End Class
 
     Public Class TextCell
@@ -117,6 +113,11 @@ Namespace Resco.Controls
             End If
             If Border <> BorderType.None Then g.DrawRectangle(Pens.Gray, r.X, r.Y, r.Width - 1, r.Height - 1)
         End Sub
+
+        ' The image's place in the cell by Alignment.
+        Private Function Place(size As Size, r As Rectangle) As Rectangle
+            Return New Rectangle(r.X + (r.Width - size.Width) * (Alignment And 3) \ 2, r.Y + (r.Height - size.Height) * (Alignment >> 2) \ 2, size.Width, size.Height)
+        End Function
     End Class
 
     Public Class SeparatorCell

@@ -43,7 +43,7 @@ Namespace Resco.Controls
         Private mHeight As Integer = 18
         Private mVisible As Boolean = True
         Friend View As DetailView
-        Friend ReadOnly Lbl As New Label With {.TextAlign = ContentAlignment.MiddleLeft}
+        Friend ReadOnly Lbl As New Label With {.TextAlign = ContentAlignment.MiddleLeft, .UseMnemonic = False}
         Friend ReadOnly Editor As Control
 
         Public Property Name As String
@@ -55,7 +55,7 @@ Namespace Resco.Controls
         Public Property LabelHeight As Integer = 16
 
         Public Sub New()
-            Me.New(New Label With {.TextAlign = ContentAlignment.MiddleLeft})
+            Me.New(New Label With {.TextAlign = ContentAlignment.MiddleLeft, .UseMnemonic = False})
         End Sub
 
         Protected Sub New(editor As Control)

@@ -1,0 +1,99 @@
+Imports System.Reflection
+Imports Resco.Controls
+
+''' <summary>
+''' Starts the program as Sub Main does (without the message loop) and drives its controls and
+''' dialogs the way a user would.
+''' </summary>
+Friend Module Harness
+    Private Const AnyMember As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    ''' <summary>Opens the main window; Fresh starts on a new database, as on the first start.</summary>
+    Function StartProgram(Optional ByVal Fresh As Boolean = True) As frm_Main
+        If frmMain IsNot Nothing Then
+            swDBEventEnabled = False
+            frmMain.Dispose()
+            DBaseHandling.conDatabase.Close()
+        End If
+        If Fresh Then IO.File.Delete(IO.Path.Combine(AppPath(), "dbShop2Go.sdf"))
+        swFirstRun = False
+        frmMain = New frm_Main()
+        frmMain.Show()
+        Application.DoEvents()
+        Return frmMain
+    End Function
+
+    ''' <summary>Runs Action on the next form of type T that opens (inside its ShowDialog).</summary>
+    Sub WhenShown(Of T As Form)(ByVal Action As Action(Of T))
+        Dim tmrWait As New Timer()
+        tmrWait.Interval = 20
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If TypeOf frm Is T AndAlso frm IsNot frmMain AndAlso frm.Visible Then
+                                             tmrWait.Dispose()
+                                             Action(DirectCast(frm, T))
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    ''' <summary>Answers the next message box with the given button (message boxes are forms in Mono).</summary>
+    Sub AnswerMessage(ByVal Answer As DialogResult, Optional ByVal Seen As List(Of String) = Nothing)
+        Dim tmrWait As New Timer()
+        tmrWait.Interval = 20
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible Then
+                                             tmrWait.Dispose()
+                                             If Seen IsNot Nothing Then Seen.Add(CStr(GetField(frm, "msgbox_text")))
+                                             frm.DialogResult = Answer
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    ''' <summary>Calls a (private) method such as an event handler.</summary>
+    Function CallMember(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return Target.GetType.GetMethod(Name, AnyMember).Invoke(Target, Args)
+    End Function
+
+    Function GetField(ByVal Target As Object, ByVal Name As String) As Object
+        Return Target.GetType.GetField(Name, AnyMember).GetValue(Target)
+    End Function
+
+    Sub SetField(ByVal Target As Object, ByVal Name As String, ByVal Value As Object)
+        Target.GetType.GetField(Name, AnyMember).SetValue(Target, Value)
+    End Sub
+
+    ''' <summary>Clicks a toolbar button: every ButtonClick handler of the toolbar runs.</summary>
+    Sub ClickToolbar(ByVal Bar As ToolBar, ByVal Index As Integer)
+        GetType(ToolBar).GetMethod("OnButtonClick", AnyMember).Invoke(Bar, New Object() {New ToolBarButtonClickEventArgs(Bar.Buttons(Index))})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks with the mouse into a cell of a row of an AdvancedList (RowIndex -1: header).</summary>
+    Sub ClickCell(ByVal List As AdvancedList, ByVal RowIndex As Integer, ByVal CellIndex As Integer)
+        If RowIndex >= 0 Then List.EnsureVisible(RowIndex)
+        For y As Integer = 0 To List.ClientSize.Height - 1
+            For x As Integer = 0 To List.ClientSize.Width - 1 Step 2
+                Dim Hit As CellEventArgs = List.GetCellAtPoint(New Point(x, y))
+                If Hit IsNot Nothing AndAlso Hit.RowIndex = RowIndex AndAlso Hit.CellIndex = CellIndex Then
+                    Dim Args As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+                    GetType(Control).GetMethod("OnMouseDown", AnyMember).Invoke(List, New Object() {Args})
+                    GetType(Control).GetMethod("OnMouseUp", AnyMember).Invoke(List, New Object() {Args})
+                    Application.DoEvents()
+                    Return
+                End If
+            Next
+        Next
+        Throw New ArgumentException("No cell " & CellIndex & " in row " & RowIndex)
+    End Sub
+
+    Function Scalar(ByVal Sql As String) As Object
+        Return New SqlCeCommand(Sql, intConDatabase).ExecuteScalar()
+    End Function
+End Module
