@@ -1,0 +1,68 @@
+Imports Resco.Controls
+
+''' <summary>The dialogs the four menus open, driven from the program's start (issue 8).</summary>
+Public Class MenuDialogTests
+
+    ' Writes the sums of three settled lists the way frm_Settlement adds them to the statistics.
+    Private Sub SettleThreeLists()
+        For Each Values As String In New String() {"'Dairy', 3.50, 2023, 5", "'Baking', 1.25, 2023, 6", "'Dairy', 2.00, 2024, 6"}
+            Scalar("INSERT INTO tblStatistics (fldCat, fldSumCat, fldYear, fldMonth) VALUES (" & Values & ")")
+        Next
+    End Sub
+
+    ' Opens a row of a menu; Action runs on the dialog of type T it opens.
+    Private Sub OpenFromMenu(Of T As Form)(ByVal Menu As MenuItem, ByVal Row As Integer, ByVal Action As Action(Of T))
+        Menu.PerformClick()
+        WhenShown(Of T)(Action)
+        ClickCell(frmMain.advL_MenuSys, Row, 1)
+    End Sub
+
+    Private Function Texts(ByVal List As AdvancedList, ByVal Cell As Integer) As String
+        Dim s As New List(Of String)
+        For Each r As Row In List.DataRows
+            s.Add(Convert.ToString(r(Cell)))
+        Next
+        Return String.Join(";", s.ToArray)
+    End Function
+
+    <Fact>
+    Public Sub StatsAdminGroupsByYearMonthCategoryAndDeletesAGroup()
+        Dim frm As frm_Main = StartProgram(True)
+        SettleThreeLists()
+        Dim Seen As New List(Of String)
+        OpenFromMenu(Of frm_Stats)(frm.sysMenuStats, 0, Sub(dlg)
+                                                            For i As Integer = 0 To 2
+                                                                dlg.cbxActionType.SelectedIndex = i
+                                                                Seen.Add(Texts(dlg.ladvStats, 0) & "|" & Texts(dlg.ladvStats, 1))
+                                                            Next
+                                                            AnswerMessage(DialogResult.Yes)
+                                                            ClickCell(dlg.ladvStats, 1, 3)
+                                                            Seen.Add(Texts(dlg.ladvStats, 0))
+                                                            ClickToolbar(dlg.tbarMain, 0)
+                                                        End Sub)
+        Assert.Equal({"2023;2024|$4.75;$2.00", "May 2023;June 2023;June 2024|$3.50;$1.25;$2.00", "Baking;Dairy|$1.25;$5.50", "Baking"}, Seen)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM tblStatistics")))
+    End Sub
+
+    <Fact>
+    Public Sub StatsHeadersShowTheSettledSumsAndExpandOneAtATime()
+        Dim frm As frm_Main = StartProgram(True)
+        SettleThreeLists()
+        Dim Seen As New List(Of String)
+        For Each Row As Integer In New Integer() {1, 2, 3}
+            OpenFromMenu(Of frm_Stats)(frm.sysMenuStats, Row, Sub(dlg)
+                                                                  Seen.Add(Texts(dlg.ladvStats, 1) & "|" & Texts(dlg.ladvStats, 2))
+                                                                  ClickCell(dlg.ladvStats, 0, 1)
+                                                                  Seen.Add(Texts(dlg.ladvStats, 1))
+                                                                  ClickCell(dlg.ladvStats, dlg.ladvStats.DataRows.Count - 1, 1)
+                                                                  Seen.Add(Texts(dlg.ladvStats, 1))
+                                                                  ClickCell(dlg.ladvStats, dlg.ladvStats.DataRows.IndexOf(dlg.ladvStats.SelectedRow), 1)
+                                                                  Seen.Add(Texts(dlg.ladvStats, 1))
+                                                                  ClickToolbar(dlg.tbarMain, 0)
+                                                              End Sub)
+        Next
+        Assert.Equal({"2023;2024|$4.75;$2.00", "2023;$1.25;$3.50;2024", "2023;2024;$2.00", "2023;2024",
+                      "May 2023;June 2023;June 2024|$3.50;$1.25;$2.00", "May 2023;$3.50;June 2023;June 2024", "May 2023;June 2023;June 2024;$2.00", "May 2023;June 2023;June 2024",
+                      "Baking;Dairy|$1.25;$5.50", "Baking;$1.25;Dairy", "Baking;Dairy;$2.00;$3.50", "Baking;Dairy"}, Seen)
+    End Sub
+End Class
