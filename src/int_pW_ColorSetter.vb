@@ -2,7 +2,8 @@ Imports System.Data.SqlServerCe
 
 ''' <summary>
 ''' The colour dialog of the Extras menu: one swatch per program colour. OK stores the colours in
-''' tblConfigs.fldAdd2, where LoadColors reads them; Cancel changes nothing.
+''' tblConfigs.fldAdd2, where LoadColors reads them; Cancel changes nothing. Each ShowDialog opens a
+''' new dialog with the program's current colours.
 ''' </summary>
 Public Class int_pW_ColorSetter
     Inherits System.Windows.Forms.Form
@@ -32,6 +33,12 @@ Public Class int_pW_ColorSetter
         tbarMain.Buttons(2).Visible = False
         Me.Controls.Add(tbarMain)
     End Sub
+
+    Public Shared Shadows Function ShowDialog() As DialogResult
+        Using dlgColors As New int_pW_ColorSetter
+            Return CType(dlgColors, Form).ShowDialog()
+        End Using
+    End Function
 
     Private Sub Swatch_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim dlgColor As New ColorDialog

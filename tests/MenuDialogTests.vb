@@ -65,4 +65,52 @@ Public Class MenuDialogTests
                       "May 2023;June 2023;June 2024|$3.50;$1.25;$2.00", "May 2023;$3.50;June 2023;June 2024", "May 2023;June 2023;June 2024;$2.00", "May 2023;June 2023;June 2024",
                       "Baking;Dairy|$1.25;$5.50", "Baking;$1.25;Dairy", "Baking;Dairy;$2.00;$3.50", "Baking;Dairy"}, Seen)
     End Sub
+    <Fact>
+    Public Sub HelpOfEachPageAndFirstStepsShowTextsWithIconsAndClose()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim Pages() As Action = {Sub()
+                                 End Sub, AddressOf frm.cmdLists.PerformClick, AddressOf frm.cmdListSelect.PerformClick, AddressOf frm.cmdCash.PerformClick,
+                                 AddressOf frm.cmdArticles.PerformClick, AddressOf frm.cmdMarkets.PerformClick, AddressOf frm.cmdCategory.PerformClick,
+                                 AddressOf frm.cmdUnity.PerformClick, Sub()
+                                                                          frm.sysMenuData.PerformClick()
+                                                                          ClickCell(frm.advL_MenuSys, 0, 1)
+                                                                      End Sub, Sub()
+                                                                                   frm.sysMenuExtras.PerformClick()
+                                                                                   ClickCell(frm.advL_MenuSys, 0, 1)
+                                                                               End Sub}
+        Dim Counts As New List(Of Integer)
+        For i As Integer = 0 To Pages.Length - 1
+            Pages(i)()
+            If i < Pages.Length - 1 Then ClickToolbar(frm.tbarMain, 2)
+            Assert.True(frm.pnlHelp.Visible)
+            Counts.Add(frm.ladvHelp.DataRows.Count)
+            For Each r As Row In frm.ladvHelp.DataRows
+                Assert.InRange(CInt(r(0)), 0, frm.lstimg16.Images.Count - 1)
+                Assert.DoesNotContain("***", CStr(r(1)))
+            Next
+            ClickToolbar(frm.tbarMain, 2)
+            Assert.False(frm.pnlHelp.Visible)
+            If i > 0 Then ClickToolbar(frm.tbarMain, 0)
+        Next
+        Assert.Equal({22, 8, 5, 4, 6, 8, 8, 8, 5, 10}, Counts)
+        Assert.True(frm.menuMain.MenuItems(0).Enabled)
+    End Sub
+    <Fact>
+    Public Sub ColoursChangeTheProgramAndStayAfterARestartAndCancelChangesNothing()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim Before As Color = frm.pnlShopCart.BackColor
+        Dim Shown As New List(Of Color)
+        For Each Button As Integer In New Integer() {1, 0}
+            OpenFromMenu(Of int_pW_ColorSetter)(frm.sysMenuExtras, 1, Sub(dlg)
+                                                                         Dim Swatches As List(Of Button) = GetField(dlg, "Swatches")
+                                                                         Shown.Add(Swatches(0).BackColor)
+                                                                         Swatches(0).BackColor = Color.Olive
+                                                                         ClickToolbar(GetField(dlg, "_tbarMain"), Button)
+                                                                     End Sub)
+            Shown.Add(frm.pnlShopCart.BackColor)
+        Next
+        Assert.Equal({Before, Before, Before, Color.Olive}.Select(Function(c) c.ToArgb), Shown.Select(Function(c) c.ToArgb))
+        frm = StartProgram(False)
+        Assert.Equal(Color.Olive.ToArgb, frm.pnlShopCart.BackColor.ToArgb)
+    End Sub
 End Class
