@@ -152,9 +152,11 @@ Partial Public Class frm_Main
                         Cursor.Current = Cursors.WaitCursor
                         Dim frmSettings As New frm_Settings
                         If frmSettings.ShowDialog() = DialogResult.OK Then
-                            ' After new settings, the scroll panel is moved back to the top and
-                            ' the current list is reloaded, so the new settings apply to it.
+                            ' After new settings, the scroll panel is moved back to the top, the
+                            ' layout is redone and the current list is reloaded, so the new
+                            ' settings apply to them.
                             pnlButtonScroll.Location = New Point(0, 0)
+                            frm_Main_Resize(frmSettings, New EventArgs)
                             LoadList(swCurrListID)
 
                             ' swExpandAll is cleared before the click, so the expand handler

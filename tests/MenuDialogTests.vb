@@ -17,6 +17,10 @@ Public Class MenuDialogTests
         ClickCell(frmMain.advL_MenuSys, Row, 1)
     End Sub
 
+    Private Function CategoryHeaders(ByVal frm As frm_Main) As Integer
+        Return frm.ladvCart.DataRows.Where(Function(r) r.TemplateIndex = 0 AndAlso CInt(r(2)) < 2).Count
+    End Function
+
     Private Function Texts(ByVal List As AdvancedList, ByVal Cell As Integer) As String
         Dim s As New List(Of String)
         For Each r As Row In List.DataRows
@@ -112,5 +116,26 @@ Public Class MenuDialogTests
         Assert.Equal({Before, Before, Before, Color.Olive}.Select(Function(c) c.ToArgb), Shown.Select(Function(c) c.ToArgb))
         frm = StartProgram(False)
         Assert.Equal(Color.Olive.ToArgb, frm.pnlShopCart.BackColor.ToArgb)
+    End Sub
+    <Fact>
+    Public Sub SettingsAreSavedAndChangeTheCartAtOnceAndAfterARestart()
+        Dim frm As frm_Main = StartProgram(True)
+        Assert.True(frm.cmdCash.Visible AndAlso CategoryHeaders(frm) > 0)
+        OpenFromMenu(Of frm_Settings)(frm.sysMenuExtras, 2, Sub(dlg)
+                                                               CType(dlg.detVSettings.Items("cbxPrices"), ItemComboBox).SelectedIndex = 0
+                                                               CType(dlg.detVSettings.Items("cbxMenSound"), ItemComboBox).SelectedIndex = 1
+                                                               CType(dlg.detVSettings.Items("chkCatHeader"), ItemCheckBox).Checked = False
+                                                               ClickToolbar(dlg.tbarMain, 0)
+                                                           End Sub)
+        Assert.Equal("010", Scalar("SELECT fldWithMoney || fldAdd1 || fldAdd3 FROM tblConfigs"))
+        For Each Start As Boolean In New Boolean() {False, True}
+            If Start Then frm = StartProgram(False)
+            Assert.False(frm.cmdCash.Visible)
+            Assert.False(frm.cmdExpand.Visible)
+            Assert.True(PlaySound)
+            Assert.DoesNotContain("$", frm.lblHeader.Text)
+            Assert.Equal(0, CategoryHeaders(frm))
+            Assert.True(frm.ladvCart.DataRows.Count > 2)
+        Next
     End Sub
 End Class
