@@ -138,4 +138,54 @@ Public Class MenuDialogTests
             Assert.True(frm.ladvCart.DataRows.Count > 2)
         Next
     End Sub
+    <Fact>
+    Public Sub InfoShowsVersionAndCultureAndRefusesAnyKeyWhileAnEmptyKeyChangesNothing()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim Seen As New List(Of String)
+        Dim Info As frm_Info = Nothing
+        OpenFromMenu(Of frm_Info)(frm.sysMenuExtras, 3, Sub(dlg)
+                                                           Info = dlg
+                                                           Seen.Add(dlg.lblVersNr.Text)
+                                                           Assert.True(dlg.dtvLicenseKey.Visible)
+                                                           dlg.dtvLicenseKey.Items("dtvtxtLicenseKey").Text = "ABCD-1234"
+                                                           AnswerMessage(DialogResult.OK, Seen)
+                                                           ClickToolbar(dlg.tbarMain, 0)
+                                                           Seen.Add(dlg.Visible.ToString)
+                                                           dlg.dtvLicenseKey.Items("dtvtxtLicenseKey").Text = ""
+                                                           ClickToolbar(dlg.tbarMain, 0)
+                                                       End Sub)
+        Assert.Equal({GetVersion() & " en-US", int_pW_LanguageText.getMessage("msgErr_WrongLicense"), "True"}, Seen)
+        Assert.Equal(DialogResult.Cancel, Info.DialogResult)
+    End Sub
+    <Fact>
+    Public Sub ImportPageAddsCategoriesAndUnitsFromTheDataFileAndAnswersTheLiteImportWithTheNotice()
+        Dim frm As frm_Main = StartProgram(True)
+        frm.sysMenuData.PerformClick()
+        ClickCell(frm.advL_MenuSys, 0, 1)
+        Dim Counts As New List(Of Integer)
+        WhenShown(Of frm_Import)(Sub(dlg)
+                                     Counts.Add(dlg.ladvCategory.DataRows.Count)
+                                     ClickCell(dlg.ladvCategory, 0, 1)
+                                     Counts.Add(dlg.ladvCatSort.DataRows.Count)
+                                     ClickToolbar(dlg.tbarMain, 0)
+                                 End Sub)
+        frm.cmdCatImport.PerformClick()
+        WhenShown(Of frm_Import)(Sub(dlg)
+                                     Counts.Add(dlg.ladvCategory.DataRows.Count)
+                                     dlg.cmdDownAll.PerformClick()
+                                     ClickToolbar(dlg.tbarMain, 0)
+                                 End Sub)
+        frm.cmdUnitImport.PerformClick()
+        Assert.Equal({11, 1, 9}, Counts)
+        Assert.Equal("Imported", Scalar("SELECT fldCategoryDescr FROM tblCategory WHERE fldCategoryName = 'Fruit'"))
+        Assert.Equal("Kilogram", Scalar("SELECT fldUnityDescr FROM tblUnity WHERE fldUnityName = 'kg'"))
+
+        Dim Seen As New List(Of String)
+        WhenShown(Of frm_Import)(Sub(dlg) ClickToolbar(dlg.tbarMain, 1))
+        AnswerMessage(DialogResult.OK, Seen)
+        frm.cmdUnitImport.PerformClick()
+        AnswerMessage(DialogResult.OK, Seen)
+        frm.cmdLiteImport.PerformClick()
+        Assert.Equal({int_pW_LanguageText.getMessage("msgInf_NoImportDataLeft"), int_pW_LanguageText.getMessage("msgInf_NotIncludedInShareware")}, Seen)
+    End Sub
 End Class
