@@ -66,7 +66,7 @@ Public Class frm_Database
 
         'read paths and add to dropdown
 
-        Dim strTemp As String = "\My Documents"
+        Dim strTemp As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         ' The order matters because index 1 must stay the program directory for Save and
         ' fileSearch.
         CType(detView.Items("cbxLocation"), Resco.Controls.ItemComboBox).Add(strTemp)

@@ -55,7 +55,7 @@ Partial Public Class frm_ListImp
         ' refill is done so the handler ignores those events.
         swLoaded = False
         CType(Me.detView.Items("cbxLocation"), Resco.Controls.ItemComboBox).Clear()
-        Dim strLocation As String = "\My Documents"
+        Dim strLocation As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         CType(Me.detView.Items("cbxLocation"), Resco.Controls.ItemComboBox).Add(strLocation)
         strLocation = "\" & int_pW_LanguageText.getMessage("lbl_ProgramDirectory")
         CType(Me.detView.Items("cbxLocation"), Resco.Controls.ItemComboBox).Add(strLocation)
@@ -172,7 +172,8 @@ Partial Public Class frm_ListImp
                     fileSearch()
                 End If
             ElseIf e.Name = "cbxLocation" Then
-                If CType(Me.detView.Items("cbxAction"), Resco.Controls.ItemComboBox).SelectedIndex = 1 Then
+                ' Both imports read the file from the chosen location.
+                If CType(Me.detView.Items("cbxAction"), Resco.Controls.ItemComboBox).SelectedIndex <> 0 Then
                     swLoaded = False
                     fileSearch()
                     swLoaded = True

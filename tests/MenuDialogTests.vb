@@ -17,6 +17,31 @@ Public Class MenuDialogTests
         ClickCell(frmMain.advL_MenuSys, Row, 1)
     End Sub
 
+    ' Answers the next message boxes in turn and records their texts.
+    Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
+        Dim Answered As New List(Of Form)
+        Dim tmrWait As New Timer()
+        tmrWait.Interval = 20
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
+                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
+                                             frm.DialogResult = Answers(Answered.Count)
+                                             Answered.Add(frm)
+                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    ' Opens a registered-only dialog behind the licence gate and drives it with Action.
+    Private Sub OpenGated(ByVal Dialog As Form, ByVal Action As Action(Of Form))
+        WhenShown(Of Form)(Action)
+        Dialog.ShowDialog()
+    End Sub
+
     Private Function CategoryHeaders(ByVal frm As frm_Main) As Integer
         Return frm.ladvCart.DataRows.Where(Function(r) r.TemplateIndex = 0 AndAlso CInt(r(2)) < 2).Count
     End Function
@@ -187,5 +212,32 @@ Public Class MenuDialogTests
         AnswerMessage(DialogResult.OK, Seen)
         frm.cmdLiteImport.PerformClick()
         Assert.Equal({int_pW_LanguageText.getMessage("msgInf_NoImportDataLeft"), int_pW_LanguageText.getMessage("msgInf_NotIncludedInShareware")}, Seen)
+    End Sub
+    <Fact>
+    Public Sub ListExchangeExportsAListAndImportsItIntoAChosenListOrAsANewList()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim ExchangeFile As String = IO.Path.Combine(AppPath(), "Sample list.S2Gl")
+        Dim Seen As New List(Of String)
+        For Each Action As Integer In New Integer() {0, 2, 1}
+            OpenGated(New frm_ListImp, Sub(dlg)
+                                           Dim Fields As DetailView = CType(dlg, frm_ListImp).detView
+                                           CType(Fields.Items("cbxAction"), ItemComboBox).SelectedIndex = Action
+                                           CType(Fields.Items("cbxLocation"), ItemComboBox).SelectedIndex = 1
+                                           Seen.Add(Fields.Items("cbxList").Text & "|" & Fields.Items(If(Action = 0, "txtFileName", "cbxFiles")).Text)
+                                           ClickToolbar(CType(dlg, frm_ListImp).tbarMain, 0)
+                                       End Sub)
+            If Action = 0 Then
+                Assert.True(IO.File.Exists(ExchangeFile))
+                Scalar("DELETE FROM tblListContent WHERE fldArt = 'Butter'")
+                AnswerMessages(Seen, DialogResult.No)
+            ElseIf Action = 2 Then
+                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldArt = 'Butter'")))
+                AnswerMessages(Seen, DialogResult.No, DialogResult.Yes)
+            End If
+        Next
+        Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM tblListContent c, tblLists l WHERE c.fldListGuid = l.fldListGuid AND l.fldListName = '1-Sample list'")))
+        Assert.False(IO.File.Exists(ExchangeFile))
+        Assert.Equal(Array.ConvertAll({"Sample list|Sample list", "Sample list|Sample list.S2Gl", "msgInf_DelImpFile", "Sample list|Sample list.S2Gl", "msgQ_ImpListExists", "msgInf_DelImpFile"},
+                                      Function(t) If(t.Contains("|"), t, int_pW_LanguageText.getMessage(t))), Seen)
     End Sub
 End Class
