@@ -240,4 +240,34 @@ Public Class MenuDialogTests
         Assert.Equal(Array.ConvertAll({"Sample list|Sample list", "Sample list|Sample list.S2Gl", "msgInf_DelImpFile", "Sample list|Sample list.S2Gl", "msgQ_ImpListExists", "msgInf_DelImpFile"},
                                       Function(t) If(t.Contains("|"), t, int_pW_LanguageText.getMessage(t))), Seen)
     End Sub
+    <Fact>
+    Public Sub DatabaseBackupRestoreAndCleanLeaveTheConnectionOpenAndAnExistingBackupIsNotOverwritten()
+        StartProgram(True)
+        Dim Backup As String = IO.Path.Combine(AppPath(), "Backup1.sdf")
+        IO.File.Delete(Backup)
+        Dim Seen As New List(Of String)
+        Dim Names As New List(Of String)
+        For Each Action As Integer In New Integer() {0, 0, 1, 2}
+            OpenGated(New frm_Database, Sub(dlg)
+                                            Dim Fields As DetailView = CType(dlg, frm_Database).detView
+                                            CType(Fields.Items("cbxAction"), ItemComboBox).SelectedIndex = Action
+                                            CType(Fields.Items("cbxLocation"), ItemComboBox).SelectedIndex = 1
+                                            Fields.Items("txtFileName").Text = "Backup1"
+                                            If Action = 1 Then Fields.Items("cbxFiles").Text = "Backup1.sdf"
+                                            ClickToolbar(CType(dlg, frm_Database).tbarMain, 0)
+                                            If dlg.Visible Then ClickToolbar(CType(dlg, frm_Database).tbarMain, 1)
+                                        End Sub)
+            Assert.Equal(ConnectionState.Open, intConDatabase.State)
+            Names.Add(CStr(Scalar("SELECT fldListName FROM tblLists WHERE fldDefault = 0")))
+            If Action = 0 AndAlso Seen.Count = 0 Then
+                Assert.True(IO.File.Exists(Backup))
+                Scalar("UPDATE tblLists SET fldListName = 'Changed' WHERE fldDefault = 0")
+                AnswerMessages(Seen, DialogResult.No)
+            End If
+        Next
+        Assert.Equal({"Sample list", "Changed", "Sample list", "Sample list"}, Names)
+        Assert.Equal({int_pW_LanguageText.getMessage("msgQ_FileExists")}, Seen)
+        Assert.Equal({"dbShop2Go.sdf"}, IO.Directory.GetFiles(AppPath(), "dbShop2Go.sdf*").Select(Function(f) IO.Path.GetFileName(f)))
+        IO.File.Delete(Backup)
+    End Sub
 End Class
