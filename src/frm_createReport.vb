@@ -217,7 +217,8 @@ Partial Public Class frm_createReport
         Dim tmpSendCombo As New Shop2Go.int_pW_CreateHTML
         ' Arguments are list GUID, list name, grouping index and the include-notes flag. The
         ' grouping index is 0, 1 or 2, in the order setText adds rpt_form_grp1 to rpt_form_grp3.
-        tmpSendCombo.createHTML(CType(Me.dtlV_Report.Items("fldListe").Value, ComboItem).Value.ToString, CType(Me.dtlV_Report.Items("fldListe").Value, ComboItem).Text.ToString, _
+        ' With no list to choose, Nothing is passed and createHTML answers that there is no data.
+        tmpSendCombo.createHTML(CType(Me.dtlV_Report.Items("fldListe").Value, ComboItem)?.Value, CType(Me.dtlV_Report.Items("fldListe").Value, ComboItem)?.Text, _
         CInt(CType(Me.dtlV_Report.Items("fldGruppierung"), ItemComboBox).SelectedIndex), CType(Me.dtlV_Report.Items("fldIncludeInfo"), ItemCheckBox).Checked)
 
 

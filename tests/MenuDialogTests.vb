@@ -42,6 +42,25 @@ Public Class MenuDialogTests
         Dialog.ShowDialog()
     End Sub
 
+    ' Enters the file name into the next save dialog and clicks its Save button.
+    Private Sub SaveAs(ByVal FileName As String)
+        Dim tmrWait As New Timer()
+        tmrWait.Interval = 20
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If frm.GetType.Name = "DialogForm" AndAlso frm.Visible Then
+                                             tmrWait.Dispose()
+                                             Dim dlg As Object = GetField(frm, "owner")
+                                             Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                             CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = FileName
+                                             CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
     Private Function CategoryHeaders(ByVal frm As frm_Main) As Integer
         Return frm.ladvCart.DataRows.Where(Function(r) r.TemplateIndex = 0 AndAlso CInt(r(2)) < 2).Count
     End Function
@@ -269,5 +288,29 @@ Public Class MenuDialogTests
         Assert.Equal({int_pW_LanguageText.getMessage("msgQ_FileExists")}, Seen)
         Assert.Equal({"dbShop2Go.sdf"}, IO.Directory.GetFiles(AppPath(), "dbShop2Go.sdf*").Select(Function(f) IO.Path.GetFileName(f)))
         IO.File.Delete(Backup)
+    End Sub
+    <Fact>
+    Public Sub ReportOfTheChosenListIsWrittenWhereTheSaveDialogSaysAndAListWithoutItemsIsRefused()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim Report As String = IO.Path.Combine(IO.Path.GetTempPath(), "Shop2GoReport.htm")
+        Dim Seen As New List(Of String)
+        Dim Html As String = ""
+        For Each Empty As Boolean In New Boolean() {False, True}
+            IO.File.Delete(Report)
+            If Empty Then Scalar("DELETE FROM tblListContent")
+            OpenFromMenu(Of frm_createReport)(frm.sysMenuData, 3, Sub(dlg)
+                                                                     Seen.Add(dlg.dtlV_Report.Items("fldListe").Text)
+                                                                     CType(dlg.dtlV_Report.Items("fldGruppierung"), ItemComboBox).SelectedIndex = 1
+                                                                     SaveAs(Report)
+                                                                     AnswerMessages(Seen, DialogResult.OK)
+                                                                     dlg.cmdCreateReport.PerformClick()
+                                                                     ClickToolbar(dlg.tbarMain, 0)
+                                                                 End Sub)
+            If Not Empty Then Html = IO.File.ReadAllText(Report)
+        Next
+        Assert.Equal({"Sample list", int_pW_LanguageText.getMessage("rpt_msgbox_created").Replace("FILENAME", Report), "", int_pW_LanguageText.getMessage("rpt_nodata")}, Seen)
+        Assert.Contains(int_pW_LanguageText.getMessage("rpt_page1_text6"), Html)
+        Assert.Contains("<td class=""cellTLeft40"">Dairy</td>", Html)
+        Assert.False(IO.File.Exists(Report))
     End Sub
 End Class
