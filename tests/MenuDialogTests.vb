@@ -313,4 +313,12 @@ Public Class MenuDialogTests
         Assert.Contains("<td class=""cellTLeft40"">Dairy</td>", Html)
         Assert.False(IO.File.Exists(Report))
     End Sub
+    <Fact>
+    Public Sub ExitEndsTheProgram()
+        Dim frm As frm_Main = StartProgram(True)
+        frm.sysMenuData.PerformClick()
+        ClickCell(frm.advL_MenuSys, 4, 1)
+        Assert.False(frm.Visible)
+        Assert.Equal(0, Application.OpenForms.Count)
+    End Sub
 End Class
