@@ -111,6 +111,8 @@ Partial Public Class frm_Main
         cbxMarketSelect.DropDownStyle = ComboBoxStyle.DropDownList
 
         modMain.int_pW_LanguageText = New int_pW_LanguageText("Shop2Go")
+        ' Closing reads the toolbar's help button, so the toolbar is there before anything can close.
+        MakeToolbar(tbarMain, tbarType.choice)
         DBaseHandling = New int_pW_DatabaseHandling()
         swDBEventEnabled = True
 
@@ -118,7 +120,8 @@ Partial Public Class frm_Main
             Dim frmLicense As New frm_Info
             frmLicense.ShowDialog()
             If Not License.REGISTERED Then
-                Application.Exit()
+                ' Closed once Load is over: a form closed inside its Load breaks the window's start.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
             End If
         End If

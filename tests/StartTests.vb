@@ -80,3 +80,21 @@ Public Class StartTests
         Assert.Equal(frm.pnlButtonControl.Width + 30, frm.pnlButtonScroll.Right)
     End Sub
 End Class
+
+Public Class TrialGateTests
+    <Fact>
+    Public Sub AFailingTrialOpensTheLicenceScreenAndEndsTheProgram()
+        StartProgram(True)
+        Dim cmd As New SqlCeCommand("UPDATE tblConfigs SET fldP1 = @First WHERE fldID = 0", intConDatabase)
+        cmd.Parameters.Add(New SqlCeParameter("@First", cylaRia.dev.License.EncryptDate(Date.Now.AddDays(-20).ToString)))
+        cmd.ExecuteNonQuery()
+        Dim Shown As Boolean
+        WhenShown(Of frm_Info)(Sub(dlg)
+                                   Shown = dlg.dtvLicenseKey.Visible
+                                   dlg.DialogResult = DialogResult.Cancel
+                               End Sub)
+        Dim frm As frm_Main = StartProgram(False)
+        Assert.True(Shown)
+        Assert.False(frm.Visible)
+    End Sub
+End Class
