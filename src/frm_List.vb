@@ -1014,7 +1014,7 @@ Public Class frm_List
             ' Selection mode stays on if focus moved into the suggestion list, or if the text
             ' equals the selected suggestion. Otherwise the popup closes and a later selection
             ' change is ignored.
-            If Not lstArtSelection.Focused Then
+            If Me.ActiveControl IsNot lstArtSelection Then
                 If lstArtSelection.Text = txtArtName.Text Then
                     swSelectionMode = True
                 Else
