@@ -102,6 +102,142 @@ Public Class ListsTests
         Assert.Equal(3D + 1.77D + 9D, Scalar("SELECT SUM(fldSumCat) FROM tblStatistics WHERE fldCat = 'Dairy'"))
     End Sub
 
+    <Fact>
+    Public Sub ArticlesShowDetailsAndAreEditedDeletedAndAddedWithNewChoices()
+        Dim frm As frm_Main = StartProgram(True)
+        frm.cmdArticles.PerformClick()
+        Assert.Equal(New String() {"Butter", "Flour", "Milk", "Sugar"}, RowTexts(frm.ladvChoice, 1))
+        ClickCell(frm.ladvChoice, 0, 1)
+        Assert.Equal(3, frm.ladvChoice.DataRows(0).CurrentTemplateIndex)
+        Assert.Equal("Dairy", frm.ladvChoice.DataRows(0)(5))
+        ClickCell(frm.ladvChoice, 0, 1)
+        Assert.Equal(2, frm.ladvChoice.DataRows(0).CurrentTemplateIndex)
+
+        WhenShown(Of frm_Articles)(Sub(dlg)
+                                       dlg.detViewArticle.Items("txtName").Text = "Bread"
+                                       dlg.detViewArticle.Items("txtOneUnity").Text = "2.50"
+                                       ClickToolbar(dlg.tbarMain, 0)
+                                   End Sub)
+        ClickCell(frm.ladvChoice, 0, 2)
+        Assert.Equal(2.5D, Scalar("SELECT fldPrefMarketPrice FROM tblArticle WHERE fldArticleName = 'Bread'"))
+        Assert.Equal(1, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldArt = 'Bread'"))
+
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvChoice, 1, 3)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblArticle WHERE fldArticleName = 'Flour'"))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldArt = 'Flour'"))
+
+        Dim Seen As New List(Of String)
+        WhenShown(Of frm_Articles)(Sub(dlg)
+                                       AnswerMessage(DialogResult.OK, Seen)
+                                       ClickToolbar(dlg.tbarMain, 0)
+                                       dlg.detViewArticle.Items("txtName").Text = "Tea"
+                                       dlg.detViewArticle.Items("cbxQty").Text = "3"
+                                       dlg.detViewArticle.Items("txtOneUnity").Text = "1.20"
+                                       WhenShown(Of frm_Categories)(Sub(cat)
+                                                                        cat.txtCatName.Text = "Drinks"
+                                                                        ClickToolbar(cat.tbarMain, 0)
+                                                                    End Sub)
+                                       dlg.cmdNewCategory.PerformClick()
+                                       WhenShown(Of frm_Markets)(Sub(mkt)
+                                                                     mkt.txtMarketName.Text = "Kiosk"
+                                                                     ClickToolbar(mkt.tbarMain, 0)
+                                                                 End Sub)
+                                       dlg.cmdNewMarket.PerformClick()
+                                       WhenShown(Of frm_Unity)(Sub(unt)
+                                                                   unt.txtUnityShort.Text = "bx"
+                                                                   unt.txtUnityName.Text = "Box"
+                                                                   ClickToolbar(unt.tbarMain, 0)
+                                                               End Sub)
+                                       dlg.cmdNewUnity.PerformClick()
+                                       ClickToolbar(dlg.tbarMain, 0)
+                                   End Sub)
+        frm.cmdChoiceNew.PerformClick()
+        Assert.Equal(modMain.int_pW_LanguageText.getMessage("msgErr_Saving") & modMain.int_pW_LanguageText.getMessage("lbl_UnityName"), Seen(0))
+        Dim Tea As String = " FROM tblArticle WHERE fldArticleName = 'Tea' AND fldCat = 'Drinks' AND fldPrefMarket = 'Kiosk' AND fldUnity = 'bx'"
+        Assert.Equal(1.2D, Scalar("SELECT fldPrefMarketPrice" & Tea))
+        Assert.Equal(3D, Scalar("SELECT fldPrefQty" & Tea))
+        Assert.Equal(New String() {"Bread", "Milk", "Sugar", "Tea"}, RowTexts(frm.ladvChoice, 1))
+    End Sub
+
+    <Fact>
+    Public Sub MarketsCategoriesAndUnitsAreAddedMadeDefaultDeletedToTheDefaultAndEdited()
+        Dim frm As frm_Main = StartProgram(True)
+        ' Page button, dialog field, name cell, default/edit/delete cells, table and name column, a name in use, where it is used, duplicate message.
+        Dim Pages() As Object = {New Object() {frm.cmdMarkets, "txtMarketName", 1, 2, 3, 4, "tblMarkets", "fldMarketName", "Corner Shop", "tblListContent WHERE fldMarket", "msgErr_MarketExists"},
+                                 New Object() {frm.cmdCategory, "txtCatName", 1, 2, 3, 4, "tblCategory", "fldCategoryName", "Dairy", "tblArticle WHERE fldCat", "msgErr_CategoryExists"},
+                                 New Object() {frm.cmdUnity, "txtUnityShort", 3, 4, 1, 2, "tblUnity", "fldUnityName", "pc", "tblArticle WHERE fldUnity", "msgErr_UnityExists"}}
+        For Each Page As Object() In Pages
+            Dim Seen As New List(Of String)
+            Dim Users As Integer = Scalar("SELECT COUNT(*) FROM " & Page(9) & " = '" & Page(8) & "'")
+            CType(Page(0), OpenNETCF.Windows.Forms.ButtonEx).PerformClick()
+            Dim Rows As Integer = frm.ladvChoice.DataRows.Count
+            WhenShown(Of Form)(Sub(dlg)
+                                   Dim Name As Mooseworks.MwTextBox = GetField(dlg, "_" & Page(1))
+                                   Name.Text = Page(8)
+                                   If TypeOf dlg Is frm_Unity Then CType(dlg, frm_Unity).txtUnityName.Text = "Zed unit"
+                                   AnswerMessage(DialogResult.OK, Seen)
+                                   ClickToolbar(GetField(dlg, "_tbarMain"), 0)
+                                   Name.Text = "Zed"
+                                   ClickToolbar(GetField(dlg, "_tbarMain"), 0)
+                               End Sub)
+            frm.cmdChoiceNew.PerformClick()
+            Assert.Equal(Rows + 1, frm.ladvChoice.DataRows.Count)
+
+            ClickCell(frm.ladvChoice, RowOf(frm.ladvChoice, Page(2), "Zed"), Page(3))
+            Assert.Equal(True, Scalar("SELECT fldDefault FROM " & Page(6) & " WHERE " & Page(7) & " = 'Zed'"))
+            AnswerMessage(DialogResult.Yes)
+            ClickCell(frm.ladvChoice, RowOf(frm.ladvChoice, Page(2), Page(8)), Page(5))
+            Assert.Equal(Users, Scalar("SELECT COUNT(*) FROM " & Page(9) & " = 'Zed'"))
+            AnswerMessage(DialogResult.OK, Seen)
+            ClickCell(frm.ladvChoice, RowOf(frm.ladvChoice, Page(2), "Zed"), Page(5))
+            Assert.Equal(New String() {modMain.int_pW_LanguageText.getMessage(Page(10)), modMain.int_pW_LanguageText.getMessage("msgInf_StdNotDeletable")}, Seen.ToArray())
+            Assert.Equal(Rows, frm.ladvChoice.DataRows.Count)
+
+            WhenShown(Of Form)(Sub(dlg)
+                                   CType(GetField(dlg, "_" & Page(1)), Mooseworks.MwTextBox).Text = "Zeta"
+                                   ClickToolbar(GetField(dlg, "_tbarMain"), 0)
+                               End Sub)
+            ClickCell(frm.ladvChoice, RowOf(frm.ladvChoice, Page(2), "Zed"), Page(4))
+            Assert.Equal(Users, Scalar("SELECT COUNT(*) FROM " & Page(9) & " = 'Zeta'"))
+            Assert.True(RowOf(frm.ladvChoice, Page(2), "Zeta") >= 0)
+        Next
+    End Sub
+
+    Private Function RowOf(ByVal List As AdvancedList, ByVal Cell As Integer, ByVal Text As String) As Integer
+        Return Array.IndexOf(RowTexts(List, Cell), Text)
+    End Function
+
+    <Fact>
+    Public Sub LetterHeaderJumpsToTheFirstRowOfItsLetters()
+        Dim frm As frm_Main = StartProgram(True)
+        For i As Integer = 10 To 40
+            Scalar("INSERT INTO tblArticle (fldArticleName, fldCat, fldUnity, fldPrefMarket) VALUES ('Zz" & i & "', 'Other', 'pc', 'Any')")
+        Next
+        frm.cmdArticles.PerformClick()
+        ClickHeader(frm.ladvChoice, 8)
+        Assert.Equal("Milk", TopRow(frm.ladvChoice)(1))
+        ClickHeader(frm.ladvChoice, 16)
+        Assert.Equal("Zz10", TopRow(frm.ladvChoice)(1))
+        ClickHeader(frm.ladvChoice, 0)
+        Assert.Equal("Butter", TopRow(frm.ladvChoice)(1))
+    End Sub
+
+    ''' <summary>Clicks with the mouse into the middle of a cell of the header row.</summary>
+    Private Sub ClickHeader(ByVal List As AdvancedList, ByVal CellIndex As Integer)
+        Dim Cell As Rectangle = List.Templates(List.HeaderRow.TemplateIndex).CellTemplates(CellIndex).Bounds
+        Dim Args As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)
+        CallMember(List, "OnMouseDown", Args)
+        CallMember(List, "OnMouseUp", Args)
+    End Sub
+
+    Private Function TopRow(ByVal List As AdvancedList) As Row
+        For y As Integer = 0 To List.ClientSize.Height
+            If List.GetCellAtPoint(New Point(5, y)) IsNot Nothing Then Return List.GetCellAtPoint(New Point(5, y)).DataRow
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>Answers the next message boxes in turn and records their texts.</summary>
     Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
         Dim Answered As New List(Of Form)
