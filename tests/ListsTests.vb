@@ -205,7 +205,7 @@ Public Class ListsTests
     End Sub
 
     Private Function RowOf(ByVal List As AdvancedList, ByVal Cell As Integer, ByVal Text As String) As Integer
-        Return Array.IndexOf(RowTexts(List, Cell), Text)
+        Return Array.FindIndex(RowTexts(List, Cell), Function(s) s.EndsWith(Text))
     End Function
 
     <Fact>
@@ -237,6 +237,96 @@ Public Class ListsTests
         Next
         Return Nothing
     End Function
+
+    <Fact>
+    Public Sub ListsPageShowsItemsCopiesAsFavouriteEditsDeletesAddsAndLoadsLists()
+        Dim frm As frm_Main = StartProgram(True)
+        frm.cmdLists.PerformClick()
+        Assert.True(frm.pnlTList.Visible)
+        Assert.Equal(New String() {"(1|4) Sample list"}, RowTexts(frm.ladvLists, 1))
+        ClickCell(frm.ladvLists, 0, 1)
+        Assert.Equal(6, frm.ladvLists.DataRows.Count)
+        Assert.Equal("Butter (3)", frm.ladvLists.DataRows(2)(0))
+        ClickCell(frm.ladvLists, 0, 1)
+        Assert.Equal(1, frm.ladvLists.DataRows.Count)
+
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvLists, 0, 2)
+        Assert.Equal(4, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldListGuid = (SELECT fldListGuid FROM tblLists WHERE fldListName = 'Copy of Sample list' AND fldFavList = 1)"))
+        Assert.Equal(New String() {"Copy of Sample list", "Items to buy"}, RowTexts(frm.ladvFavs, 1))
+
+        WhenShown(Of frm_List)(Sub(dlg)
+                                   dlg.detVList.Items("txtName").Value = "Other"
+                                   ClickToolbar(dlg.tbarMain, 0)
+                               End Sub)
+        frm.cmdTNewList.PerformClick()
+        WhenShown(Of frm_List)(Sub(dlg)
+                                   dlg.detVList.Items("txtName").Value = "Weekly"
+                                   ClickToolbar(dlg.tbarMain, 0)
+                               End Sub)
+        ClickCell(frm.ladvLists, RowOf(frm.ladvLists, 1, "Sample list"), 3)
+        Assert.Equal(New String() {"(0|0) Other", "(1|4) Weekly"}, RowTexts(frm.ladvLists, 1))
+
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvLists, 0, 4)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblLists WHERE fldListName = 'Other'"))
+        ClickCell(frm.ladvLists, 0, 6)
+        Assert.True(frm.pnlShopCart.Visible)
+        Assert.Equal(" Weekly", frm.cmdListSelect.Text)
+    End Sub
+
+    <Fact>
+    Public Sub FavouritesMakeListsEditDeleteAndAdd()
+        Dim frm As frm_Main = StartProgram(True)
+        Scalar("INSERT INTO tblListContent (fldListGuid, fldArt, fldCat, fldUnity, fldMarket, fldPrice, fldQuantity) SELECT fldMasterListGuid, 'Eggs', 'Dairy', 'pc', 'Any', 0.2, 10 FROM tblConfigs")
+        Scalar("INSERT INTO tblLists (fldListName, fldFavList) VALUES ('Party', 1)")
+        Scalar("INSERT INTO tblListContent (fldListGuid, fldArt, fldCat, fldUnity, fldMarket, fldPrice, fldQuantity) SELECT fldListGuid, 'Cake', 'Other', 'pc', 'Any', 5, 1 FROM tblLists WHERE fldListName = 'Party'")
+        frm.cmdLists.PerformClick()
+        Assert.Equal(New String() {"Items to buy", "Party"}, RowTexts(frm.ladvFavs, 1))
+
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvFavs, 0, 2)
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvFavs, 1, 2)
+        Assert.Equal(New String() {"(0|1) List from Items to buy", "(0|1) List from Party", "(1|4) Sample list"}, RowTexts(frm.ladvLists, 1))
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldListGuid = (SELECT fldMasterListGuid FROM tblConfigs)"))
+        Assert.Equal(2, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldArt = 'Cake'"))
+
+        ClickCell(frm.ladvFavs, 0, 4)
+        Assert.Equal(2, frm.ladvFavs.DataRows.Count)
+        WhenShown(Of frm_List)(Sub(dlg)
+                                   dlg.detVList.Items("txtFavDescr").Value = "Birthday"
+                                   ClickToolbar(dlg.tbarMain, 0)
+                               End Sub)
+        ClickCell(frm.ladvFavs, 1, 3)
+        Assert.Equal("Birthday", Scalar("SELECT fldFavDescr FROM tblLists WHERE fldListName = 'Party'"))
+        AnswerMessage(DialogResult.Yes)
+        ClickCell(frm.ladvFavs, 1, 4)
+        Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblLists WHERE fldListName = 'Party'"))
+
+        WhenShown(Of frm_List)(Sub(dlg)
+                                   dlg.detVList.Items("txtName").Value = "Picnic"
+                                   ClickToolbar(dlg.tbarMain, 0)
+                               End Sub)
+        frm.cmdTNewFav.PerformClick()
+        Assert.Equal(New String() {"Items to buy", "Picnic"}, RowTexts(frm.ladvFavs, 1))
+    End Sub
+
+    <Fact>
+    Public Sub BackFromEveryPageReturnsToTheCartWithTheCurrentList()
+        Dim frm As frm_Main = StartProgram(True)
+        Dim Rows As Integer = frm.ladvCart.DataRows.Count
+        Dim Pages() As Object = {frm.cmdLists, True, frm.cmdCash, True, frm.cmdArticles, False}
+        For i As Integer = 0 To Pages.Length - 1 Step 2
+            CType(Pages(i), OpenNETCF.Windows.Forms.ButtonEx).PerformClick()
+            Assert.False(frm.pnlShopCart.Visible)
+            If Pages(i + 1) Then ClickToolbar(frm.tbarMain, 0) Else frm.cmdChoiceBack.PerformClick()
+            Assert.True(frm.pnlShopCart.Visible)
+            Assert.False(frm.pnlTList.Visible OrElse frm.pnlChoice.Visible)
+            Assert.Equal(" Sample list", frm.cmdListSelect.Text)
+            Assert.Equal(Rows, frm.ladvCart.DataRows.Count)
+        Next
+    End Sub
 
     ''' <summary>Answers the next message boxes in turn and records their texts.</summary>
     Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
