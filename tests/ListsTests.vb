@@ -204,10 +204,6 @@ Public Class ListsTests
         Next
     End Sub
 
-    Private Function RowOf(ByVal List As AdvancedList, ByVal Cell As Integer, ByVal Text As String) As Integer
-        Return Array.FindIndex(RowTexts(List, Cell), Function(s) s.EndsWith(Text))
-    End Function
-
     <Fact>
     Public Sub LetterHeaderJumpsToTheFirstRowOfItsLetters()
         Dim frm As frm_Main = StartProgram(True)
@@ -222,21 +218,6 @@ Public Class ListsTests
         ClickHeader(frm.ladvChoice, 0)
         Assert.Equal("Butter", TopRow(frm.ladvChoice)(1))
     End Sub
-
-    ''' <summary>Clicks with the mouse into the middle of a cell of the header row.</summary>
-    Private Sub ClickHeader(ByVal List As AdvancedList, ByVal CellIndex As Integer)
-        Dim Cell As Rectangle = List.Templates(List.HeaderRow.TemplateIndex).CellTemplates(CellIndex).Bounds
-        Dim Args As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)
-        CallMember(List, "OnMouseDown", Args)
-        CallMember(List, "OnMouseUp", Args)
-    End Sub
-
-    Private Function TopRow(ByVal List As AdvancedList) As Row
-        For y As Integer = 0 To List.ClientSize.Height
-            If List.GetCellAtPoint(New Point(5, y)) IsNot Nothing Then Return List.GetCellAtPoint(New Point(5, y)).DataRow
-        Next
-        Return Nothing
-    End Function
 
     <Fact>
     Public Sub ListsPageShowsItemsCopiesAsFavouriteEditsDeletesAddsAndLoadsLists()
@@ -345,6 +326,25 @@ Public Class ListsTests
                                  End Sub
         tmrWait.Start()
     End Sub
+
+    Private Function RowOf(ByVal List As AdvancedList, ByVal Cell As Integer, ByVal Text As String) As Integer
+        Return Array.FindIndex(RowTexts(List, Cell), Function(s) s.EndsWith(Text))
+    End Function
+
+    ''' <summary>Clicks with the mouse into the middle of a cell of the header row.</summary>
+    Private Sub ClickHeader(ByVal List As AdvancedList, ByVal CellIndex As Integer)
+        Dim Cell As Rectangle = List.Templates(List.HeaderRow.TemplateIndex).CellTemplates(CellIndex).Bounds
+        Dim Args As New MouseEventArgs(MouseButtons.Left, 1, Cell.X + Cell.Width \ 2, Cell.Y + Cell.Height \ 2, 0)
+        CallMember(List, "OnMouseDown", Args)
+        CallMember(List, "OnMouseUp", Args)
+    End Sub
+
+    Private Function TopRow(ByVal List As AdvancedList) As Row
+        For y As Integer = 0 To List.ClientSize.Height
+            If List.GetCellAtPoint(New Point(5, y)) IsNot Nothing Then Return List.GetCellAtPoint(New Point(5, y)).DataRow
+        Next
+        Return Nothing
+    End Function
 
     Private Function RowTexts(ByVal List As AdvancedList, ByVal Cell As Integer) As String()
         Dim Texts As New List(Of String)
