@@ -111,8 +111,6 @@ Partial Public Class frm_Main
         cbxMarketSelect.DropDownStyle = ComboBoxStyle.DropDownList
 
         modMain.int_pW_LanguageText = New int_pW_LanguageText("Shop2Go")
-        ' Closing reads the toolbar's help button, so the toolbar is there before anything can close.
-        MakeToolbar(tbarMain, tbarType.choice)
         DBaseHandling = New int_pW_DatabaseHandling()
         swDBEventEnabled = True
 
@@ -120,6 +118,8 @@ Partial Public Class frm_Main
             Dim frmLicense As New frm_Info
             frmLicense.ShowDialog()
             If Not License.REGISTERED Then
+                ' Closing reads the toolbar's help button.
+                MakeToolbar(tbarMain, tbarType.choice)
                 ' Closed once Load is over: a form closed inside its Load breaks the window's start.
                 Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
@@ -173,8 +173,6 @@ Partial Public Class frm_Main
         wkCurrSection = Sections.Cart
         ShowPanels()
         LoadList(strLastListID)
-        ' The layouts are made for a 240 pixel wide Pocket PC screen.
-        Me.ClientSize = New Size(240, 268 + tbarMain.Height)
         Cursor.Current = Cursors.Default
     End Sub
 

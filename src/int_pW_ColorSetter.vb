@@ -14,7 +14,6 @@ Public Class int_pW_ColorSetter
         Dim TextIDs() As String = {"lbl_ColorBack", "lbl_ColorMenu", "lbl_ColorButton", "lbl_ColorTabBack", "lbl_ColorTabHead", "lbl_ColorTabSel"}
         Dim Colors() As Color = {wkBackColor, wkMenuBackColor, wkButtonColor, wkTabBackColor, wkTabHeadColor, wkTabSelColor}
         Me.Text = int_pW_LanguageText.getMessage("mnuExtra_Colors")
-        Me.ClientSize = New Size(240, 268)
         Me.BackColor = wkBackColor
         For i As Integer = 0 To TextIDs.Length - 1
             Dim lblColor As New Label
@@ -28,9 +27,9 @@ Public Class int_pW_ColorSetter
             Me.Controls.Add(cmdSwatch)
             Swatches.Add(cmdSwatch)
         Next
+        Me.Controls.Add(tbarMain)
         MakeToolbar(tbarMain, tbarType.dialog)
         tbarMain.Buttons(2).Visible = False
-        Me.Controls.Add(tbarMain)
     End Sub
 
     Private Sub Swatch_Click(ByVal sender As Object, ByVal e As System.EventArgs)

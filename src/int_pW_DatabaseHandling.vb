@@ -100,8 +100,10 @@ Public Class int_pW_DatabaseHandling
 
     Private Function getFoldCTime() As Date
         ' The install time: on Linux a folder's creation time moves whenever a file in it is
-        ' added or removed, so the time the program file was written stands in for it.
-        Return System.IO.File.GetLastWriteTime(System.Reflection.Assembly.GetExecutingAssembly.Location)
+        ' added or removed, so the time the program file was written stands in for it, to the
+        ' second like the stored dates.
+        Dim dateInstall As Date = System.IO.File.GetLastWriteTime(System.Reflection.Assembly.GetExecutingAssembly.Location)
+        Return dateInstall.AddTicks(-(dateInstall.Ticks Mod TimeSpan.TicksPerSecond))
     End Function
 
     Private Function getdbCTime() As Date
