@@ -365,13 +365,14 @@ Partial Public Class frm_Main
                 ' If either expansion throws, swFirstRun stays True and the next load tries again.
                 Try
                     ' Row 0 is the first category header here, since open categories are added
-                    ' before the billed group.
+                    ' before the billed group, which is the last row.
                     LoadCatContent(Me.ladvCart.DataRows(0)(1), 0, True)
                     Me.ladvCart.DataRows(0)(0) = 11
                     Me.ladvCart.DataRows(0)(2) = 1
-                    LoadCatContent("", 4, True)
-                    Me.ladvCart.DataRows(4)(0) = 11
-                    Me.ladvCart.DataRows(4)(2) = 3
+                    Dim iBilled As Integer = Me.ladvCart.DataRows.Count - 1
+                    LoadCatContent("", iBilled, True)
+                    Me.ladvCart.DataRows(iBilled)(0) = 11
+                    Me.ladvCart.DataRows(iBilled)(2) = 3
                     swFirstRun = False
                 Catch ex As Exception
                 End Try

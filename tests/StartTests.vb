@@ -6,7 +6,6 @@ Public Class StartTests
     <Fact>
     Public Sub StartOpensTheCartWithTheSampleListAndASecondStartKeepsTheData()
         Dim frm As frm_Main = StartProgram(True)
-        Assert.True(swFirstRun)
         Assert.Same(frm, frmMain)
         Assert.True(frm.pnlShopCart.Visible)
         Assert.Equal(" Sample list", frm.cmdListSelect.Text)
