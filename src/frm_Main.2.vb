@@ -118,7 +118,10 @@ Partial Public Class frm_Main
             Dim frmLicense As New frm_Info
             frmLicense.ShowDialog()
             If Not License.REGISTERED Then
-                Application.Exit()
+                ' Closing reads the toolbar's help button.
+                MakeToolbar(tbarMain, tbarType.choice)
+                ' Closed once Load is over: a form closed inside its Load breaks the window's start.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
             End If
         End If
@@ -170,8 +173,6 @@ Partial Public Class frm_Main
         wkCurrSection = Sections.Cart
         ShowPanels()
         LoadList(strLastListID)
-        ' The layouts are made for a 240 pixel wide Pocket PC screen.
-        Me.ClientSize = New Size(240, 268 + tbarMain.Height)
         Cursor.Current = Cursors.Default
     End Sub
 
