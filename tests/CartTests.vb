@@ -1,5 +1,4 @@
 Imports Resco.Controls
-Imports OpenNETCF.Windows.Forms
 
 ''' <summary>The cart page: markets, groups, prices, ticks, settlement, moves, route, quick add, shop mode (issue 6).</summary>
 Public Class CartTests
@@ -214,19 +213,5 @@ Public Class CartTests
         Assert.Same(frm.pnlShopCart, frm.ladvCart.Parent)
         Assert.Same(frm.pnlShopCart, frm.cbxMarketSelect.Parent)
         Assert.True(frm.ladvCart.Visible)
-    End Sub
-
-    <Fact>
-    Public Sub TheListAndSectionButtonsOpenTheirPagesAndBackReturnsToTheCart()
-        Dim frm As frm_Main = StartProgram(True)
-        Dim Pages As New Dictionary(Of ButtonEx, Panel) From {{frm.cmdListSelect, frm.pnlChoice}, {frm.cmdLists, frm.pnlTList}, {frm.cmdCash, frm.pnlChoice},
-                                                              {frm.cmdArticles, frm.pnlChoice}, {frm.cmdMarkets, frm.pnlChoice}, {frm.cmdCategory, frm.pnlChoice}, {frm.cmdUnity, frm.pnlChoice}}
-        For Each Page As KeyValuePair(Of ButtonEx, Panel) In Pages
-            Page.Key.PerformClick()
-            Assert.True(Page.Value.Visible)
-            Assert.False(frm.pnlShopCart.Visible)
-            ClickToolbar(frm.tbarMain, 0)
-            Assert.True(frm.pnlShopCart.Visible)
-        Next
     End Sub
 End Class

@@ -296,6 +296,7 @@ Public Class ListsTests
     <Fact>
     Public Sub BackFromEveryPageReturnsToTheCartWithTheCurrentList()
         Dim frm As frm_Main = StartProgram(True)
+        ClickToolbar(frm.tbarMain, 3)
         Dim Rows As Integer = frm.ladvCart.DataRows.Count
         Dim Pages() As Object = {frm.cmdLists, True, frm.cmdCash, True, frm.cmdArticles, False}
         For i As Integer = 0 To Pages.Length - 1 Step 2
