@@ -34,6 +34,8 @@ Public Class clsFullScreen
             .MaximizeBox = False
             .FormBorderStyle = FormBorderStyle.None
             .WindowState = FormWindowState.Maximized
+            ' Without a window manager maximizing does nothing here: fill the Pocket PC's screen.
+            .ClientSize = New Size(240, 320)
         End With
 
         ' hide the taskbar (note that this does NOT restore it)

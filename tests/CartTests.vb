@@ -200,7 +200,7 @@ Public Class CartTests
         Dim InShopMode As Boolean
         Dim Markets As String = ""
         WhenShown(Of frm_ShopCart)(Sub(dlg)
-                                       InShopMode = frm.ladvCart.Parent Is dlg AndAlso frm.cbxMarketSelect.Parent Is dlg AndAlso dlg.FormBorderStyle = FormBorderStyle.None
+                                       InShopMode = frm.ladvCart.Parent Is dlg AndAlso frm.cbxMarketSelect.Parent Is dlg AndAlso dlg.FormBorderStyle = FormBorderStyle.None AndAlso frm.cmdLAdvDown.Bottom = dlg.ClientSize.Height
                                        dlg.cmdRight.PerformClick()
                                        Markets = frm.lblHeader.Text
                                        dlg.cmdLeft.PerformClick()
