@@ -193,7 +193,8 @@ Module modMain
     ''' Rebuilds the toolbar: dialog gives OK, Cancel, Help; choice gives Back, New, Help, Refresh;
     ''' listcontent gives Back, Expand, Help. The image index of each button is its position.
     ''' Help is a push button whose Pushed state the forms set themselves. Like every form on
-    ''' the Pocket PC, the toolbar's form fills the 240x320 screen: 268 pixels above the toolbar.
+    ''' the Pocket PC, the toolbar's form fills the 240x320 screen: a form still at its designed
+    ''' size gets 268 pixels above the toolbar.
     ''' </summary>
     Public Sub MakeToolbar(ByVal tb As ToolBar, ByVal Type As tbarType)
         Dim TextIDs() As String
@@ -213,7 +214,7 @@ Module modMain
             tbButton.ImageIndex = i
             tb.Buttons.Add(tbButton)
         Next
-        tb.FindForm.ClientSize = New Size(240, 268 + tb.Height)
+        If tb.FindForm.ClientSize.Width <> 240 Then tb.FindForm.ClientSize = New Size(240, 268 + tb.Height)
     End Sub
 
     ''' <summary>
