@@ -16,25 +16,6 @@ Public Class CartTests
         Return frm.ladvCart.DataRows.IndexOf(frm.ladvCart.SelectedRow)
     End Function
 
-    ''' <summary>Answers the next message boxes in turn with the given buttons and records their texts.</summary>
-    Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
-        Dim Answered As New List(Of Form)
-        Dim tmrWait As New Timer()
-        tmrWait.Interval = 20
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
-                                             Answered.Add(frm)
-                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
-                                             frm.DialogResult = Answers(Answered.Count - 1)
-                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
-    End Sub
-
     <Fact>
     Public Sub AMarketShowsItsItemsGroupedByCategoryWithTheSumAndTheBoughtGroup()
         Dim frm As frm_Main = StartProgram(True)

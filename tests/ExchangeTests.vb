@@ -72,14 +72,7 @@ Public Class ExchangeTests
     Private Function Report(ByVal ListGuid As String, ByVal Group As Integer, ByVal IncludeInfo As Boolean, ByVal Seen As List(Of String)) As String
         Dim File As String = TempDir & "\Report" & Group & IncludeInfo & ".htm"
         IO.File.Delete(File)
-        WhenShown(Of Form)(Sub(dlg)
-                               For Each Ctl As Control In dlg.Controls
-                                   If Ctl.Text = "Sample list" Then Ctl.Text = File
-                               Next
-                               For Each Ctl As Control In dlg.Controls
-                                   If Ctl.Text = "Save" Then CType(Ctl, Button).PerformClick()
-                               Next
-                           End Sub)
+        SaveAs(File)
         AnswerMessage(DialogResult.OK, Seen)
         Call New int_pW_CreateHTML().createHTML(ListGuid, "Sample list", Group, IncludeInfo)
         Return If(IO.File.Exists(File), IO.File.ReadAllText(File), "")

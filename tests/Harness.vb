@@ -39,16 +39,41 @@ Friend Module Harness
         tmrWait.Start()
     End Sub
 
-    ''' <summary>Answers the next message box with the given button (message boxes are forms in Mono).</summary>
-    Sub AnswerMessage(ByVal Answer As DialogResult, Optional ByVal Seen As List(Of String) = Nothing)
+    ''' <summary>Answers the next message boxes in turn (message boxes are forms in Mono) and records their texts.</summary>
+    Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
+        Dim Answered As New List(Of Form)
         Dim tmrWait As New Timer()
         tmrWait.Interval = 20
         AddHandler tmrWait.Tick, Sub()
                                      For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible Then
+                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
+                                             Answered.Add(frm)
+                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
+                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
+                                             frm.DialogResult = Answers(Answered.Count - 1)
+                                             Exit For
+                                         End If
+                                     Next
+                                 End Sub
+        tmrWait.Start()
+    End Sub
+
+    Sub AnswerMessage(ByVal Answer As DialogResult, Optional ByVal Seen As List(Of String) = Nothing)
+        AnswerMessages(If(Seen, New List(Of String)), Answer)
+    End Sub
+
+    ''' <summary>Enters the file name into the next save dialog and clicks its Save button.</summary>
+    Sub SaveAs(ByVal FileName As String)
+        Dim tmrWait As New Timer()
+        tmrWait.Interval = 20
+        AddHandler tmrWait.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms
+                                         If frm.GetType.Name = "DialogForm" AndAlso frm.Visible Then
                                              tmrWait.Dispose()
-                                             If Seen IsNot Nothing Then Seen.Add(CStr(GetField(frm, "msgbox_text")))
-                                             frm.DialogResult = Answer
+                                             Dim dlg As Object = GetField(frm, "owner")
+                                             Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                             CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = FileName
+                                             CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
                                              Exit For
                                          End If
                                      Next

@@ -310,24 +310,6 @@ Public Class ListsTests
         Next
     End Sub
 
-    ''' <summary>Answers the next message boxes in turn and records their texts.</summary>
-    Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
-        Dim Answered As New List(Of Form)
-        Dim tmrWait As New Timer With {.Interval = 20}
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
-                                             Answered.Add(frm)
-                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
-                                             frm.DialogResult = Answers(Answered.Count - 1)
-                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
-    End Sub
-
     Private Function RowOf(ByVal List As AdvancedList, ByVal Cell As Integer, ByVal Text As String) As Integer
         Return Array.FindIndex(RowTexts(List, Cell), Function(s) s.EndsWith(Text))
     End Function

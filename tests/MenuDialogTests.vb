@@ -275,48 +275,10 @@ Public Class MenuDialogTests
         ClickCell(frmMain.advL_MenuSys, Row, 1)
     End Sub
 
-    ' Answers the next message boxes in turn and records their texts.
-    Private Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
-        Dim Answered As New List(Of Form)
-        Dim tmrWait As New Timer()
-        tmrWait.Interval = 20
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
-                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
-                                             frm.DialogResult = Answers(Answered.Count)
-                                             Answered.Add(frm)
-                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
-    End Sub
-
     ' Opens a registered-only dialog behind the licence gate and drives it with Action.
     Private Sub OpenGated(ByVal Dialog As Form, ByVal Action As Action(Of Form))
         WhenShown(Of Form)(Action)
         Dialog.ShowDialog()
-    End Sub
-
-    ' Enters the file name into the next save dialog and clicks its Save button.
-    Private Sub SaveAs(ByVal FileName As String)
-        Dim tmrWait As New Timer()
-        tmrWait.Interval = 20
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "DialogForm" AndAlso frm.Visible Then
-                                             tmrWait.Dispose()
-                                             Dim dlg As Object = GetField(frm, "owner")
-                                             Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                                             CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = FileName
-                                             CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
     End Sub
 
     Private Function CategoryHeaders(ByVal frm As frm_Main) As Integer
