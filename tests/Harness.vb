@@ -23,15 +23,20 @@ Friend Module Harness
         Return frmMain
     End Function
 
-    ''' <summary>Runs Action on the next form of type T that opens (inside its ShowDialog).</summary>
-    Sub WhenShown(Of T As Form)(ByVal Action As Action(Of T))
+    ''' <summary>
+    ''' Runs Action on each of the next Count forms that open and match (inside their ShowDialog),
+    ''' with the form's place in that order.
+    ''' </summary>
+    Private Sub OnOpen(ByVal Match As Func(Of Form, Boolean), ByVal Count As Integer, ByVal Action As Action(Of Form, Integer))
+        Dim Handled As New List(Of Form)
         Dim tmrWait As New Timer()
         tmrWait.Interval = 20
         AddHandler tmrWait.Tick, Sub()
                                      For Each frm As Form In Application.OpenForms
-                                         If TypeOf frm Is T AndAlso frm IsNot frmMain AndAlso frm.Visible Then
-                                             tmrWait.Dispose()
-                                             Action(DirectCast(frm, T))
+                                         If frm.Visible AndAlso Match(frm) AndAlso Not Handled.Contains(frm) Then
+                                             Handled.Add(frm)
+                                             If Handled.Count = Count Then tmrWait.Dispose()
+                                             Action(frm, Handled.Count - 1)
                                              Exit For
                                          End If
                                      Next
@@ -39,23 +44,18 @@ Friend Module Harness
         tmrWait.Start()
     End Sub
 
+    ''' <summary>Runs Action on the next form of type T that opens (inside its ShowDialog).</summary>
+    Sub WhenShown(Of T As Form)(ByVal Action As Action(Of T))
+        OnOpen(Function(frm) TypeOf frm Is T AndAlso frm IsNot frmMain, 1, Sub(frm, i) Action(DirectCast(frm, T)))
+    End Sub
+
     ''' <summary>Answers the next message boxes in turn (message boxes are forms in Mono) and records their texts.</summary>
     Sub AnswerMessages(ByVal Seen As List(Of String), ByVal ParamArray Answers() As DialogResult)
-        Dim Answered As New List(Of Form)
-        Dim tmrWait As New Timer()
-        tmrWait.Interval = 20
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "MessageBoxForm" AndAlso frm.Visible AndAlso Not Answered.Contains(frm) Then
-                                             Answered.Add(frm)
-                                             If Answered.Count = Answers.Length Then tmrWait.Dispose()
-                                             Seen.Add(CStr(GetField(frm, "msgbox_text")))
-                                             frm.DialogResult = Answers(Answered.Count - 1)
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
+        OnOpen(Function(frm) frm.GetType.Name = "MessageBoxForm", Answers.Length,
+               Sub(frm, i)
+                   Seen.Add(CStr(GetField(frm, "msgbox_text")))
+                   frm.DialogResult = Answers(i)
+               End Sub)
     End Sub
 
     Sub AnswerMessage(ByVal Answer As DialogResult, Optional ByVal Seen As List(Of String) = Nothing)
@@ -64,21 +64,13 @@ Friend Module Harness
 
     ''' <summary>Enters the file name into the next save dialog and clicks its Save button.</summary>
     Sub SaveAs(ByVal FileName As String)
-        Dim tmrWait As New Timer()
-        tmrWait.Interval = 20
-        AddHandler tmrWait.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType.Name = "DialogForm" AndAlso frm.Visible Then
-                                             tmrWait.Dispose()
-                                             Dim dlg As Object = GetField(frm, "owner")
-                                             Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                                             CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = FileName
-                                             CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
-                                             Exit For
-                                         End If
-                                     Next
-                                 End Sub
-        tmrWait.Start()
+        OnOpen(Function(frm) frm.GetType.Name = "DialogForm", 1,
+               Sub(frm, i)
+                   Dim dlg As Object = GetField(frm, "owner")
+                   Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = FileName
+                   CType(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
+               End Sub)
     End Sub
 
     ''' <summary>Calls a (private) method such as an event handler.</summary>
