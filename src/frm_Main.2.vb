@@ -190,6 +190,11 @@ Partial Public Class frm_Main
         For Each ladv As Resco.Controls.AdvancedList In New Resco.Controls.AdvancedList() {ladvCart, ladvChoice, ladvLists, ladvFavs, ladvHelp, advL_MenuSys}
             ladv.BackColor = wkTabBackColor
         Next
+        ladvCart.Templates(2).BackColor = wkTabSelColor
+        ladvCart.Templates(4).BackColor = wkTabSelColor
+        ladvCart.Templates(5).BackColor = wkTabSelColor
+        ladvLists.Templates(1).BackColor = wkTabSelColor
+        ladvFavs.Templates(1).BackColor = wkTabSelColor
         lblHeader.BackColor = wkTabHeadColor
         lblChoiceHeader.BackColor = wkTabHeadColor
     End Sub

@@ -85,13 +85,15 @@ Public Class MenuDialogTests
                                                                          Dim Swatches As List(Of Button) = GetField(dlg, "Swatches")
                                                                          Shown.Add(Swatches(0).BackColor)
                                                                          Swatches(0).BackColor = Color.Olive
+                                                                         Swatches(5).BackColor = Color.Teal
                                                                          ClickToolbar(GetField(dlg, "_tbarMain"), Button)
                                                                      End Sub)
             Shown.Add(frm.pnlShopCart.BackColor)
         Next
         Assert.Equal({Before, Before, Before, Color.Olive}.Select(Function(c) c.ToArgb), Shown.Select(Function(c) c.ToArgb))
+        Assert.Equal(Color.Teal.ToArgb, frm.ladvCart.Templates(2).BackColor.ToArgb)
         frm = StartProgram(False)
-        Assert.Equal(Color.Olive.ToArgb, frm.pnlShopCart.BackColor.ToArgb)
+        Assert.Equal({Color.Olive.ToArgb, Color.Teal.ToArgb}, {frm.pnlShopCart.BackColor.ToArgb, frm.ladvCart.Templates(2).BackColor.ToArgb})
     End Sub
 
     <Fact>
