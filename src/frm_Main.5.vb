@@ -93,6 +93,12 @@ Partial Public Class frm_Main
             sqlReader.Dispose()
             sqlComm.Dispose()
         End If
+
+        ' The list shown now is the one that the next start opens.
+        sqlComm = New SqlCeCommand("UPDATE tblConfigs SET fldLastListGuid = @ListID WHERE fldID = 0", intConDatabase)
+        sqlComm.Parameters.Add(New SqlCeParameter("@ListID", swCurrListID))
+        sqlComm.ExecuteNonQuery()
+        sqlComm.Dispose()
     End Sub
 
     ''' <summary>

@@ -12,11 +12,12 @@ Public Class StartTests
         Assert.True(frm.ladvCart.DataRows.Count > 3)
         Assert.Equal("Corner Shop", frm.cbxMarketSelect.Text)
 
-        Dim cmd As New SqlCeCommand("UPDATE tblLists SET fldListName = 'Kept' WHERE fldListGuid = (SELECT fldLastListGuid FROM tblConfigs)", intConDatabase)
-        cmd.ExecuteNonQuery()
+        Scalar("INSERT INTO tblLists (fldListName, fldShopDate) VALUES ('Other', '2000-01-01T00:00:00')")
+        frm.cmdListSelect.PerformClick()
+        ClickCell(frm.ladvChoice, 0, 0)
         frm = StartProgram(False)
         Assert.False(swFirstRun)
-        Assert.Equal(" Kept", frm.cmdListSelect.Text)
+        Assert.Equal(" Other", frm.cmdListSelect.Text)
     End Sub
 
     <Fact>
