@@ -618,9 +618,11 @@ Public Class frm_Articles
                 detViewArticle.Items.Item("txtQuantUnity").Label = detViewArticle.Items.Item("cbxQty").Text & " " & detViewArticle.Items.Item("cbxUnity").Text
             ElseIf TypeOf e.item Is Resco.Controls.ItemTextBox Then
                 ' A text of length 1 holds the first character typed, so uppercasing it
-                ' capitalises the start of every text field.
+                ' capitalises the start of every text field. SelectionStart = 1 keeps the caret
+                ' after it.
                 If CType(e.item, Resco.Controls.ItemTextBox).Text.Length = 1 Then
                     CType(e.item, Resco.Controls.ItemTextBox).Text = CType(e.item, Resco.Controls.ItemTextBox).Text.ToUpper
+                    CType(e.item, Resco.Controls.ItemTextBox).SelectionStart = 1
                 End If
             End If
         End If

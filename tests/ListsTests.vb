@@ -100,6 +100,8 @@ Public Class ListsTests
         Assert.Equal(True, Scalar("SELECT fldFavList FROM tblLists WHERE fldListName = 'Sample list'"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldBilled = 1"))
         Assert.Equal(3D + 1.77D + 9D, Scalar("SELECT SUM(fldSumCat) FROM tblStatistics WHERE fldCat = 'Dairy'"))
+        frm.Close()
+        Assert.Equal("", Scalar("SELECT fldLastListGuid FROM tblConfigs"))
     End Sub
 
     <Fact>
@@ -131,7 +133,9 @@ Public Class ListsTests
         WhenShown(Of frm_Articles)(Sub(dlg)
                                        AnswerMessage(DialogResult.OK, Seen)
                                        ClickToolbar(dlg.tbarMain, 0)
-                                       dlg.detViewArticle.Items("txtName").Text = "Tea"
+                                       Dim txtName As TextBox = GetField(dlg.detViewArticle.Items("txtName"), "Editor")
+                                       txtName.SelectedText = "t"
+                                       txtName.SelectedText = "ea"
                                        dlg.detViewArticle.Items("cbxQty").Text = "3"
                                        dlg.detViewArticle.Items("txtOneUnity").Text = "1.20"
                                        WhenShown(Of frm_Categories)(Sub(cat)

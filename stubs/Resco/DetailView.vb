@@ -283,6 +283,7 @@ Namespace Resco.Controls
     Public Class ItemDateTime
         Inherits Item
         Private mFormat, mNoneText As String
+        Private mShowsNone As Boolean
 
         ' The Value of an item that holds no date.
         Public Shared ReadOnly NoneDateTime As DateTime = DateTime.MinValue
@@ -295,7 +296,17 @@ Namespace Resco.Controls
                                                 ShowFormat()
                                                 OnChanged()
                                             End Sub
+            ' Mono's picker raises no event when its check box is ticked or cleared.
+            AddHandler Picker.MouseUp, AddressOf ShowChecked
+            AddHandler Picker.KeyUp, AddressOf ShowChecked
             ShowFormat()
+        End Sub
+
+        Private Sub ShowChecked()
+            If (Picker.ShowCheckBox AndAlso Not Picker.Checked) <> mShowsNone Then
+                ShowFormat()
+                OnChanged()
+            End If
         End Sub
 
         Private ReadOnly Property Picker As DateTimePicker
@@ -354,7 +365,8 @@ Namespace Resco.Controls
         End Property
 
         Private Sub ShowFormat()
-            If Picker.ShowCheckBox AndAlso Not Picker.Checked Then
+            mShowsNone = Picker.ShowCheckBox AndAlso Not Picker.Checked
+            If mShowsNone Then
                 Picker.CustomFormat = "'" & mNoneText & "'"
             Else
                 Picker.CustomFormat = If(String.IsNullOrEmpty(mFormat), Globalization.DateTimeFormatInfo.CurrentInfo.ShortDatePattern, mFormat)
