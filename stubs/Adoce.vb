@@ -107,6 +107,10 @@ Namespace InTheHand.AdoceNet
             End Get
         End Property
 
+        ''' <summary>The rows were read in full when it opened; nothing stays open.</summary>
+        Public Sub Close()
+        End Sub
+
         Public Sub MoveFirst()
             If data.Rows.Count = 0 Then Throw New InvalidOperationException("The recordset has no rows.")
             pos = 0

@@ -62,6 +62,10 @@ Namespace OpenNETCF.Win32
         Public Function GetValue(ByVal name As String) As Object
             Return key.GetValue(name)
         End Function
+
+        Public Sub Close()
+            key.Close()
+        End Sub
     End Class
 
 End Namespace

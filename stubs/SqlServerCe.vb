@@ -103,9 +103,12 @@ Namespace System.Data.SqlServerCe
     End Class
 
     Public Class SqlCeCommand
+        Implements IDisposable
         Public Property CommandText As String
         Public Property CommandType As CommandType = CommandType.Text
         Public Property Connection As SqlCeConnection
+        ''' <summary>Kept only: the command joins its connection's open transaction anyway.</summary>
+        Public Property Transaction As SqlCeTransaction
         Public ReadOnly Property Parameters As New List(Of SqlCeParameter)
 
         Public Sub New()
@@ -118,6 +121,11 @@ Namespace System.Data.SqlServerCe
         Public Sub New(ByVal sql As String, ByVal con As SqlCeConnection)
             CommandText = sql
             Connection = con
+        End Sub
+
+        Public Sub New(ByVal sql As String, ByVal con As SqlCeConnection, ByVal tx As SqlCeTransaction)
+            Me.New(sql, con)
+            Transaction = tx
         End Sub
 
         ''' <summary>The parameters are bound by name when the command runs.</summary>
@@ -137,7 +145,7 @@ Namespace System.Data.SqlServerCe
         End Function
 
         ''' <summary>A command holds nothing open between executions.</summary>
-        Public Sub Dispose()
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
@@ -205,6 +213,7 @@ Namespace System.Data.SqlServerCe
     End Class
 
     Public Class SqlCeEngine
+        Implements IDisposable
         Private ReadOnly connectionString As String
 
         Public Sub New(ByVal connectionString As String)
@@ -228,7 +237,7 @@ Namespace System.Data.SqlServerCe
         End Sub
 
         ''' <summary>An engine holds nothing open.</summary>
-        Public Sub Dispose()
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
