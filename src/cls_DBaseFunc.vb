@@ -292,6 +292,7 @@ Public Class cls_DBaseFunc
                     .MoveNext()
                 Loop
             End If
+            .Close()
         End With
         '-------------------------------------------------------------------------------------------
         'Move carts that may exist with this market to the default market
@@ -307,6 +308,7 @@ Public Class cls_DBaseFunc
                     .MoveNext()
                 Loop
             End If
+            .Close()
         End With
         '-------------------------------------------------------------------------------------------
 
@@ -339,6 +341,7 @@ Public Class cls_DBaseFunc
             .Fields("fldMarketName").Value = Marketname
             'Update the returnds recordset
             .Update()
+            .Close()
         End With
 
         'Force dset to update changes
@@ -440,6 +443,7 @@ Public Class cls_DBaseFunc
 
             'Update the returnds recordset
             .Update()
+            .Close()
         End With
 
         Dim dr As DataRow()
@@ -475,6 +479,7 @@ Public Class cls_DBaseFunc
 
                 'Update the returnds recordset
                 .Update()
+                .Close()
             End With
 
             'Force dset to update changes
@@ -622,6 +627,7 @@ Public Class cls_DBaseFunc
 
             'Update the returnds recordset
             .Update()
+            .Close()
         End With
 
         'Force dset to update changes
@@ -660,6 +666,7 @@ Public Class cls_DBaseFunc
 
             'Update the returnds recordset
             .Update()
+            .Close()
         End With
 
         'Force dset to update changes
