@@ -240,7 +240,7 @@ Partial Public Class frmMain
             dview.Table = dsetShop.Tables("tblArticle")
             ' Prefix search: quotes are doubled so a name like "Jo's" gives "fldArticleName LIKE
             ' 'Jo''s*'".
-            dview.RowFilter = "fldArticleName LIKE '" & txtArtikelIns.Text.Replace("'", "''") & "*'"
+            dview.RowFilter = "fldArticleName LIKE '" & EscapeLikeValue(txtArtikelIns.Text.Replace("'", "''")) & "*'"
 
             dview.Sort = "fldArticleName ASC"
             lstArtSelection.DataSource = dview
@@ -268,6 +268,19 @@ Partial Public Class frmMain
         End Try
 
     End Sub
+
+    Private Function EscapeLikeValue(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 
     Private Function GetPrefMarketID() As String
         Dim drows() As DataRow
@@ -442,6 +455,7 @@ Partial Public Class frmMain
                     ' If the article is not yet in the cart, Select returns no rows, indexing (0)
                     ' throws, and the empty Catch below swallows it; falling through means "new
                     ' cart entry".
+                    If Not lstArtSelection.Text = txtArtikelIns.Text Then Exit Try
                     drow = dsetShop.Tables("tblShoppingCart").Select("fldArticleID = '" & lstArtSelection.SelectedValue & "'")(0)
 
                     If MessageBox.Show("This article is already in your list." & vbCrLf & "Would you like to update it?", _
