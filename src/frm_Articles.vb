@@ -222,7 +222,7 @@ Public Class frm_Articles
                 .Items.Item("txtName").Tag = rsRead("fldArticleName")
                 .Items.Item("txtDescr").Text = rsRead("fldArticleDescr")
                 .Items.Item("cbxQty").Text = DBaseHandling.GetLocalMoney(rsRead("fldPrefQty").ToString, False, False, False)
-                CType(.Items.Item("cbxCategory"), Resco.Controls.ItemComboBox).SelectedItem = rsRead("fldCat")
+                CType(.Items.Item("cbxCategory"), Resco.Controls.ItemComboBox).Value = rsRead("fldCat")
                 CType(.Items.Item("cbxMarket"), Resco.Controls.ItemComboBox).Value = rsRead("fldPrefMarket")
                 .Items.Item("txtOneUnity").Text = DBaseHandling.GetLocalMoney(rsRead("fldPrefMarketPrice").ToString, False, True, False)
                 .Items.Item("txtQuantUnity").Text = DBaseHandling.GetLocalMoney(rsRead("fldTotalSum").ToString, False, True, False)
@@ -351,6 +351,7 @@ Public Class frm_Articles
                     strSQL = strSQL & strUID.ToString.Replace("'", "''") & "'"
 
                     rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
+                    rs.Transaction = trans
                     rs.ExecuteNonQuery()
 
                     ' Entries at the preferred market get the new name, category, unit and entered
@@ -432,6 +433,7 @@ Public Class frm_Articles
 
             rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
             swExist = rs.ExecuteScalar
+            rs.Dispose()
             If swExist = Nothing Then
 
                 Try
@@ -450,6 +452,7 @@ Public Class frm_Articles
                     strSQL = strSQL & DBaseHandling.MakeDBMoney(detViewArticle.Items.Item("txtOneUnity").Text) & ")"
                     rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
                     rs.ExecuteNonQuery()
+                    rs.Dispose()
                     trans.Commit()
                     trans.Dispose()
 
@@ -460,6 +463,7 @@ Public Class frm_Articles
 
                     rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
                     strUID = rs.ExecuteScalar.ToString
+                    rs.Dispose()
 
                     Return True
                 Catch ex As SqlServerCe.SqlCeException
