@@ -106,7 +106,7 @@ Public Class frm_Categories
                     ' sync.
                     If chbxDefault.Checked Then
                         strSql = "UPDATE tblCategory SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
-                        rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase)
+                        rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase, TX)
                         rs.ExecuteNonQuery()
                     End If
                     strSql = "UPDATE tblCategory SET fldCategoryName = '"
@@ -118,7 +118,7 @@ Public Class frm_Categories
                     strSql &= "GetDate(), fldSynced = 0 WHERE fldCatGuid = '"
                     strSql &= Replace(strUID, "'", "''") & "'"
 
-                    rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase)
+                    rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase, TX)
                     rs.ExecuteNonQuery()
 
                     'jetzt die felder checken, die die bezeichnung benutzen
@@ -216,7 +216,7 @@ Public Class frm_Categories
                     TX = intConDatabase.BeginTransaction()
                     If chbxDefault.Checked Then
                         strSql = "UPDATE tblCategory SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
-                        rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase)
+                        rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase, TX)
                         rs.ExecuteNonQuery()
                     End If
                     ' fldCatGuid, fldTimeStamp and fldSynced are left to the table's defaults. The
@@ -225,7 +225,7 @@ Public Class frm_Categories
                     strSql &= txtCatName.Text.Replace("'", "''") & "', '"
                     strSql &= txtCatDescr.Text.Replace("'", "''") & "', "
                     strSql &= chbxDefault.CheckState & ")"
-                    rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase)
+                    rs = New System.Data.SqlServerCe.SqlCeCommand(strSql, intConDatabase, TX)
                     rs.ExecuteNonQuery()
 
                     TX.Commit()
