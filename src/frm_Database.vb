@@ -243,6 +243,8 @@ Public Class frm_Database
                 Return True
             Catch ex As Exception
                 MessageBox.Show(int_pW_LanguageText.getMessage("msgErr_MakeBackup"), int_pW_LanguageText.getMessage("msgCapt_Error"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                If intConDatabase.State = System.Data.ConnectionState.Closed Then intConDatabase.Open()
+                swDBEventEnabled = True
                 Return False
             End Try
 
@@ -271,13 +273,20 @@ Public Class frm_Database
                 ' The live database is first copied to "_temp" and is overwritten only after that.
                 ' The temp copy is deleted once the restore copy succeeds.
                 File.Copy(strTemp, strTemp & "_temp", True)
-                File.Copy(strSave, strTemp, True)  'Copy the backup file into the database
+                Try
+                    File.Copy(strSave, strTemp, True)  'Copy the backup file into the database
+                Catch
+                    File.Copy(strTemp & "_temp", strTemp, True)
+                    Throw
+                End Try
                 File.Delete(strTemp & "_temp")
                 intConDatabase.Open()
                 swDBEventEnabled = True
                 Return True
             Catch ex As Exception
                 MessageBox.Show(int_pW_LanguageText.getMessage("msgErr_RestoreBackup"), int_pW_LanguageText.getMessage("msgCapt_Error"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                If intConDatabase.State = System.Data.ConnectionState.Closed Then intConDatabase.Open()
+                swDBEventEnabled = True
                 Return False
             End Try
         Else
@@ -344,12 +353,13 @@ Public Class frm_Database
 
         Try
 
-            Dim SqlEngine As New System.Data.SqlServerCe.SqlCeEngine("Data Source=" & strFilePath & ";password=" & strPass)
+            Using SqlEngine As New System.Data.SqlServerCe.SqlCeEngine("Data Source=" & strFilePath & ";password=" & strPass)
 
-            ' Compact writes to a ".tmp" file beside the target, and only then is the original
-            ' replaced. Only SqlCeException is caught here, so errors from Delete or Move reach
-            ' the caller.
-            SqlEngine.Compact("Data Source=" & strFilePath & ".tmp;password=" & strPass)
+                ' Compact writes to a ".tmp" file beside the target, and only then is the original
+                ' replaced. Only SqlCeException is caught here, so errors from Delete or Move reach
+                ' the caller.
+                SqlEngine.Compact("Data Source=" & strFilePath & ".tmp;password=" & strPass)
+            End Using
             File.Delete(strFilePath)
             File.Move(strFilePath & ".tmp", strFilePath)
             Return True
