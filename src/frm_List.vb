@@ -44,6 +44,8 @@ Public Class frm_List
     ''' cancelled.
     ''' </summary>
     Private AddedArt As New ArrayList
+    ' Market of each entry in AddedArt, at the same index.
+    Private AddedArtMarket As New ArrayList
     Private swScreenType As enScreenType
     Private swResizeEnabled As Boolean = True
     Private swShow As Boolean
@@ -167,6 +169,7 @@ Public Class frm_List
                 Else
                     t = t + 1
                 End If
+                rs.Dispose()
             Loop
             pnlEditList.Visible = True
         End If
@@ -335,6 +338,8 @@ Public Class frm_List
                 End If
             End With
         Loop
+        rdr1.Close()
+        rdr1.Dispose()
         rs.Dispose()
         Try
             ' Count and sum are read again from tblListContent, so the screen shows what is
@@ -414,6 +419,8 @@ Public Class frm_List
                     currListCount = CInt(rdr("fldTotalCount").ToString)
                     currListPrice = DBaseHandling.GetLocalMoney(rdr("fldTotalSum").ToString, True, True, True)
                 Loop
+                rdr.Close()
+                rdr.Dispose()
                 headerdata = New ArrayList
                 ' The two header entries fill the two text cells of the header template: count on
                 ' the left, sum on the right.
@@ -532,9 +539,10 @@ Public Class frm_List
                         t = intConDatabase.BeginTransaction
                         If strUID = "" Then
                             '--wird nur beim allerersten speichern einer Liste durchlaufen
+                            Dim NewListGuid As Guid = Guid.NewGuid()
                             If swEditFav = True Then
                                 ' first save of a bookmark
-                                StrQry = "INSERT INTO tblLists (fldListName, fldSumBrutto, fldFavList, fldFavDescr) VALUES ('"
+                                StrQry = "INSERT INTO tblLists (fldListGuid, fldListName, fldSumBrutto, fldFavList, fldFavDescr) VALUES (@ListGuid, '"
                                 StrQry = StrQry & Me.detVList.Items("txtName").Tag & "', "
                                 ' A bookmark is inserted with fldFavList = 1 but without
                                 ' fldDefault. Only a list with both flags is used as the to-buy
@@ -543,7 +551,7 @@ Public Class frm_List
                                 StrQry = StrQry & Me.detVList.Items("txtFavDescr").Tag & "')"
                             Else
                                 ' first save of a new list
-                                StrQry = "INSERT INTO tblLists (fldListName, fldShopDate, fldSumBrutto) VALUES ('"
+                                StrQry = "INSERT INTO tblLists (fldListGuid, fldListName, fldShopDate, fldSumBrutto) VALUES (@ListGuid, '"
                                 StrQry = StrQry & Me.detVList.Items("txtName").Tag & "', '"
                                 If Me.detVList.Items("cbxDate").Value = Resco.Controls.ItemDateTime.NoneDateTime Then
                                     Me.detVList.Items("cbxDate").Tag = System.Data.SqlTypes.SqlDateTime.MinValue.ToSqlString.Value
@@ -554,12 +562,11 @@ Public Class frm_List
                                 StrQry = StrQry & Me.detVList.Items("txtSum").Tag & ")"
                             End If
                             rs = New Data.SqlServerCe.SqlCeCommand(StrQry, intConDatabase)
+                            rs.Parameters.Add(New Data.SqlServerCe.SqlCeParameter("@ListGuid", NewListGuid))
                             rs.ExecuteNonQuery()
-                            ' The new row's fldListGuid is not returned by the INSERT, so it is
-                            ' read back as the row with the newest fldTimeStamp. This only works
-                            ' while the insert just made, inside this transaction, is the most
-                            ' recent row in tblLists.
-                            StrQry = "SELECT fldListGuid FROM tblLists ORDER BY fldTimeStamp DESC"
+                            ' The new row's fldListGuid is set by the INSERT above, and the row
+                            ' is read back by that guid.
+                            StrQry = "SELECT fldListGuid FROM tblLists WHERE fldListGuid = @ListGuid"
                             rs.CommandText = StrQry
                             Dim UID As Object = rs.ExecuteScalar()
                             ' From here on strUID is set, so every later SaveList takes the UPDATE
@@ -974,6 +981,7 @@ Public Class frm_List
         If TypeOf sender Is ComboBox Then
             If SIP.Enabled Then SIP.Enabled = False
             CType(sender, ComboBox).BackColor = System.Drawing.Color.White
+            If sender Is cbxQuant Then txtQuant.BackColor = System.Drawing.Color.White
         ElseIf sender Is cbxQuant Then
             txtQuant.BackColor = System.Drawing.Color.White
             CType(sender, ComboBox).BackColor = System.Drawing.Color.White
@@ -1024,6 +1032,7 @@ Public Class frm_List
             Else
                 swSelectionMode = True
             End If
+            CType(sender, Mooseworks.MwTextBox).BackColor = wkBackColor
         Else
             CType(sender, Mooseworks.MwTextBox).BackColor = wkBackColor
         End If
@@ -1060,6 +1069,8 @@ Public Class frm_List
                     ' Save Article and close Form with OK
                     If SaveArticle() Then
                         Me.DialogResult = Windows.Forms.DialogResult.OK
+                    Else
+                        e.Cancel = True
                     End If
                 Else
                     Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -1263,7 +1274,8 @@ Public Class frm_List
                 swLoaded = False
                 DataView1 = New DataView
                 DataView1.Table = dset.Tables("tblArticles")
-                DataView1.RowFilter = "fldArticleName LIKE '" & txtArtName.Text.Replace("'", "''") & "*'"
+                ' Brackets, * and % are put in brackets, so that they match as typed.
+                DataView1.RowFilter = "fldArticleName LIKE '" & System.Text.RegularExpressions.Regex.Replace(txtArtName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*'"
                 DataView1.Sort = "fldArticleName ASC"
                 lstArtSelection.DataSource = DataView1
                 lstArtSelection.DisplayMember = "fldArticleName"
@@ -1327,7 +1339,7 @@ Public Class frm_List
         Try
             ' The quantity must parse as a plain decimal with the current culture's separator. A
             ' sign, a thousands separator or letters raise the error, and the save is aborted.
-            If CBool(Decimal.Parse(txtQuant.Text, Globalization.NumberStyles.AllowDecimalPoint)) Then
+            If Decimal.Parse(txtQuant.Text, Globalization.NumberStyles.AllowDecimalPoint) >= 0 Then
                 txtQuant.Tag = DBaseHandling.MakeDBMoney(Me.txtQuant.Text)
             End If
         Catch ex As Exception
@@ -1410,6 +1422,7 @@ Public Class frm_List
                         ' AddedArt records every name inserted during this session, so
                         ' DelAddedItems can remove them if a new list is cancelled.
                         AddedArt.Add(Me.txtArtName.Text)
+                        AddedArtMarket.Add(Me.cbxMarket.SelectedValue.ToString)
                         rs2.Dispose()
                         t.Commit()
                         t.Dispose()
@@ -1417,7 +1430,7 @@ Public Class frm_List
 
                     Catch ex As System.Data.SqlServerCe.SqlCeException
                         MessageBox.Show(.getMessage("msgErr_Saving"), .getMessage("msgCapt_Error"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                        rs.Dispose()
+                        rs2.Dispose()
                         t.Rollback()
                         t.Dispose()
                         Return False
@@ -1452,7 +1465,7 @@ Public Class frm_List
                 Return True
             Catch ex As System.Data.SqlServerCe.SqlCeException
                 MessageBox.Show(int_pW_LanguageText.getMessage("msgErr_Saving"), int_pW_LanguageText.getMessage("msgCapt_Error"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-                rs.Dispose()
+                rs2.Dispose()
                 t.Rollback()
                 t.Dispose()
                 Return False
@@ -1523,8 +1536,8 @@ Public Class frm_List
                             str = str & "'tblListContent', 'fldItemGuid', '''" & CType(e, Resco.Controls.RowEventArgs).DataRow(5).ToString & "''')"
                             rs3.CommandText = str
                             rs3.ExecuteNonQuery()
-                            rs3.Dispose()
                         End If
+                        rs3.Dispose()
                         cmdClearFields.PerformClick()
                         LoadListContent(Me.strUID)
                     End If
@@ -1591,14 +1604,17 @@ Public Class frm_List
             End If
 
             If AddedArt.Count > 0 Then
-                ' Deletes by list and name only, so every row of that name in this list goes,
-                ' whatever its market.
+                ' Deletes by list, name and the market the item was added at, so rows of that
+                ' name at other markets stay.
                 For i = 0 To AddedArt.Count - 1
                     str = "DELETE FROM tblListContent WHERE fldListGuid = '" & Me.strUID
                     str = str & "' AND fldArt = '" & AddedArt(i).ToString.Replace("'", "''") & "'"
+                    str = str & " AND fldMarket = @Market"
                     rs = New Data.SqlServerCe.SqlCeCommand(str, intConDatabase)
+                    rs.Parameters.Add(New Data.SqlServerCe.SqlCeParameter("@Market", AddedArtMarket(i)))
                     rs.ExecuteNonQuery()
                     If swDesktop Then
+                        rs.Parameters.Clear()
                         str = "INSERT INTO tblDeleted (fldTableName, fldFieldName, fldKeyValue) VALUES ("
                         str = str & "'tblListContent', 'fldListGuid|fldArt', '''" & Me.strUID
                         str = str & "''|''" & AddedArt(i).ToString.Replace("'", "''") & "''')"
@@ -1674,7 +1690,7 @@ Public Class frm_List
                             t.Dispose()
                             rs.Dispose()
                         Catch ex2 As Exception
-                            MessageBox.Show(ex.Message)
+                            MessageBox.Show(ex2.Message)
                             t.Rollback()
                             t.Dispose()
                             rs.Dispose()

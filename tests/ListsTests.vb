@@ -65,6 +65,21 @@ Public Class ListsTests
         Assert.Equal(2D, Scalar("SELECT fldPrefQty FROM tblArticle WHERE fldArticleName = 'Mango'"))
         Assert.Equal(6D, Scalar("SELECT fldQuantity" & InList & " AND fldArt = 'Milk' AND fldMarket = 'Corner Shop'"))
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldListGuid = (SELECT fldMasterListGuid FROM tblConfigs)"))
+
+        ' Cancelling an edit takes back the article added at another market, not the one before it.
+        WhenShown(Of frm_List)(Sub(dlg)
+                                   dlg.cmdEditArticles.PerformClick()
+                                   dlg.txtArtName.Focus()
+                                   dlg.txtArtName.Text = "Mango"
+                                   dlg.lstArtSelection.Focus()
+                                   dlg.lstArtSelection.SelectedIndex = 0
+                                   dlg.cbxMarket.SelectedValue = "Corner Shop"
+                                   dlg.cmdSaveArticle.PerformClick()
+                                   ClickToolbar(dlg.tbarMain, 0)
+                                   ClickToolbar(dlg.tbarMain, 1)
+                               End Sub)
+        ClickCell(frm.ladvChoice, RowOf(frm.ladvChoice, 0, "Party"), 2)
+        Assert.Equal("Supermarket", Scalar("SELECT fldMarket" & InList & " AND fldArt = 'Mango'"))
     End Sub
 
     <Fact>
