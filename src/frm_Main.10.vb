@@ -123,6 +123,7 @@ Partial Public Class frm_Main
                                 e.DataRow.Item(3) = currMenge & " " & Einheit
                                 e.DataRow.Item(4) = DBaseHandling.GetLocalMoney(CType(currMenge, Double) * CType(currPreis, Double), True, True, True)
                             End If
+                            currPriceInput.Dispose()
                             If swFullScreen = True Then
                                 frmShopCart.cmdExit.Visible = True
                                 frmShopCart.cmdLeft.Visible = True
@@ -138,10 +139,12 @@ Partial Public Class frm_Main
                             weitersAgbeCartReader.Dispose()
                         Catch weiterBestelExp As SqlCeException
                             MessageBox.Show(weiterBestelExp.Message)
-                            weitersAugabeCartTrans.Rollback()
-                            weitersAugabeCartTrans.Dispose()
-                            weitersAgbeCartReader.Dispose()
-                            weitersAgabeCartCom.Dispose()
+                            If weitersAugabeCartTrans IsNot Nothing Then
+                                weitersAugabeCartTrans.Rollback()
+                                weitersAugabeCartTrans.Dispose()
+                            End If
+                            If weitersAgbeCartReader IsNot Nothing Then weitersAgbeCartReader.Dispose()
+                            If weitersAgabeCartCom IsNot Nothing Then weitersAgabeCartCom.Dispose()
                         End Try
                     Case 6
                         ' Column 6 flips between 1 and 2 only when CheckArticle returns True;
@@ -224,10 +227,12 @@ Partial Public Class frm_Main
                             weitersAgbeCartReader.Dispose()
                         Catch weiterBestelExp As SqlCeException
                             MessageBox.Show(weiterBestelExp.Message)
-                            weitersAugabeCartTrans.Rollback()
-                            weitersAugabeCartTrans.Dispose()
-                            weitersAgbeCartReader.Dispose()
-                            weitersAgabeCartCom.Dispose()
+                            If weitersAugabeCartTrans IsNot Nothing Then
+                                weitersAugabeCartTrans.Rollback()
+                                weitersAugabeCartTrans.Dispose()
+                            End If
+                            If weitersAgbeCartReader IsNot Nothing Then weitersAgbeCartReader.Dispose()
+                            If weitersAgabeCartCom IsNot Nothing Then weitersAgabeCartCom.Dispose()
                         End Try
                     Case 6
                         If e.CellData = 1 Then
@@ -307,10 +312,12 @@ Partial Public Class frm_Main
                             weitersAgbeCartReader.Dispose()
                         Catch weiterBestelExp As SqlCeException
                             MessageBox.Show(weiterBestelExp.Message)
-                            weitersAugabeCartTrans.Rollback()
-                            weitersAugabeCartTrans.Dispose()
-                            weitersAgbeCartReader.Dispose()
-                            weitersAgabeCartCom.Dispose()
+                            If weitersAugabeCartTrans IsNot Nothing Then
+                                weitersAugabeCartTrans.Rollback()
+                                weitersAugabeCartTrans.Dispose()
+                            End If
+                            If weitersAgbeCartReader IsNot Nothing Then weitersAgbeCartReader.Dispose()
+                            If weitersAgabeCartCom IsNot Nothing Then weitersAgabeCartCom.Dispose()
                         End Try
                     Case 6
 
@@ -389,10 +396,12 @@ Partial Public Class frm_Main
                             weitersAgbeCartReader.Dispose()
                         Catch weiterBestelExp As SqlCeException
                             MessageBox.Show(weiterBestelExp.Message)
-                            weitersAugabeCartTrans.Rollback()
-                            weitersAugabeCartTrans.Dispose()
-                            weitersAgbeCartReader.Dispose()
-                            weitersAgabeCartCom.Dispose()
+                            If weitersAugabeCartTrans IsNot Nothing Then
+                                weitersAugabeCartTrans.Rollback()
+                                weitersAugabeCartTrans.Dispose()
+                            End If
+                            If weitersAgbeCartReader IsNot Nothing Then weitersAgbeCartReader.Dispose()
+                            If weitersAgabeCartCom IsNot Nothing Then weitersAgabeCartCom.Dispose()
                         End Try
                     Case 6
 
