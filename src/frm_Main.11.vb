@@ -47,6 +47,7 @@ Partial Public Class frm_Main
             ' fldBilled value.
             wkTrans.Commit()
             wkTrans.Dispose()
+            wkTrans = Nothing
             wkSQLComm.Dispose()
 
             ' --- get the total article to buy --- 
@@ -86,8 +87,10 @@ Partial Public Class frm_Main
         Catch SqlExc As SqlCeException
             MessageBox.Show(SqlExc.Message)
 
-            wkTrans.Rollback()
-            wkTrans.Dispose()
+            If wkTrans IsNot Nothing Then
+                wkTrans.Rollback()
+                wkTrans.Dispose()
+            End If
             wkSQLComm.Dispose()
             CheckArticle = False
         End Try
