@@ -368,14 +368,18 @@ Partial Public Class frm_Main
             ' at this point.
             lfrmList = New frm_List(True, False, Me.swCurrListID, True)
 
-            ' Any result other than OK, Cancel included, leaves the market content as it was.
-            If lfrmList.ShowDialog() = DialogResult.OK Then
+            Try
+                ' Any result other than OK, Cancel included, leaves the market content as it was.
+                If lfrmList.ShowDialog() = DialogResult.OK Then
 
-                ' The market is reloaded by the name in the combo box, so the items come from
-                ' whatever market is selected when the dialog closes.
-                Me.LoadMarketContent(Me.cbxMarketSelect.Text)
+                    ' The market is reloaded by the name in the combo box, so the items come from
+                    ' whatever market is selected when the dialog closes.
+                    Me.LoadMarketContent(Me.cbxMarketSelect.Text)
 
-            End If
+                End If
+            Finally
+                lfrmList.Dispose()
+            End Try
         End If
     End Sub   'cmdQuickAdd_Click
 
