@@ -1323,7 +1323,7 @@ Partial Public Class frm_Main
                     Me.ladvChoice.Templates(5).CellTemplates(4).Bounds = Rect
                     Rect = New Rectangle(16, 1, 163 + 80, 16)
                     Me.ladvChoice.Templates(6).CellTemplates(1).Bounds = Rect
-                    Rect = New Rectangle(159, 1, 16, 16)
+                    Rect = New Rectangle(179 + 80, 1, 16, 16)
                     Me.ladvChoice.Templates(6).CellTemplates(2).Bounds = Rect
                     Rect = New Rectangle(275, 1, 16, 16)
                     Me.ladvChoice.Templates(6).CellTemplates(3).Bounds = Rect
