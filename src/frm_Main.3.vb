@@ -32,6 +32,7 @@ Partial Public Class frm_Main
                         If frmNew.ShowDialog() = DialogResult.OK Then
                             cmdUnity.PerformClick()
                         End If
+                        frmNew.Dispose()
 
                     Case 1 ' new category
                         Cursor.Current = Cursors.WaitCursor
@@ -39,6 +40,7 @@ Partial Public Class frm_Main
                         If frmNew.ShowDialog() = DialogResult.OK Then
                             cmdCategory.PerformClick()
                         End If
+                        frmNew.Dispose()
 
                     Case 2 ' new article
                         Cursor.Current = Cursors.WaitCursor
@@ -46,6 +48,7 @@ Partial Public Class frm_Main
                         If frmNew.ShowDialog() = DialogResult.OK Then
                             cmdArticles.PerformClick()
                         End If
+                        frmNew.Dispose()
 
                     Case 3 ' new market
                         Cursor.Current = Cursors.WaitCursor
@@ -53,6 +56,7 @@ Partial Public Class frm_Main
                         If frmNew.ShowDialog() = DialogResult.OK Then
                             cmdMarkets.PerformClick()
                         End If
+                        frmNew.Dispose()
 
                     Case 4 ' new list
                         Cursor.Current = Cursors.WaitCursor
@@ -60,6 +64,7 @@ Partial Public Class frm_Main
                         If frmNew.ShowDialog() = DialogResult.OK Then
                             cmdLists.PerformClick()
                         End If
+                        frmNew.Dispose()
 
                 End Select
 
