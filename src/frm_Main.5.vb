@@ -71,6 +71,8 @@ Partial Public Class frm_Main
                 ' LoadList("").
                 cmdListSelect.Text = " " & sqlComm.ExecuteScalar().ToString()
             Catch excListFaceText As Exception
+                sqlReader.Dispose()
+                sqlComm.Dispose()
                 swCurrListID = ""
                 LoadList("")
                 Exit Sub
