@@ -92,7 +92,7 @@ Partial Public Class frm_Main
                                     Dim wkSQL As String = "DELETE FROM tblListContent WHERE fldArt = '" & _
                                                           e.DataRow(1).ToString.Replace("'", "''") & "'"
 
-                                    wkCommand = New SqlCeCommand(wkSQL, intConDatabase)
+                                    wkCommand = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                     wkCommand.ExecuteNonQuery()
 
                                     ' Template 2 rows keep the article GUID in column 4 and all
@@ -208,7 +208,7 @@ Partial Public Class frm_Main
                                     Try
                                         Dim wkSQL As String = "SELECT fldUnityName FROM tblUnity WHERE fldDefault = 1"
 
-                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase)
+                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                         ' This relies on a row with fldDefault = 1. Its name
                                         ' replaces the deleted unit's name in every dependent
                                         ' record.
@@ -268,13 +268,13 @@ Partial Public Class frm_Main
                                 ' the previous default in place.
                                 Dim wkSQL As String = "UPDATE tblUnity SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                 wkCmd.ExecuteNonQuery()
 
                                 wkSQL = "UPDATE tblUnity SET fldDefault = 1, fldSynced = 0 "
                                 wkSQL &= "WHERE fldUnityGuid = '" & e.DataRow(5).ToString & "'"
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd.CommandText = wkSQL
                                 wkCmd.ExecuteNonQuery()
 
                                 wkTrans.Commit()
@@ -307,7 +307,7 @@ Partial Public Class frm_Main
                                 ' transaction. Any exception rolls back both updates.
                                 Dim wkSQL As String = "UPDATE tblCategory SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                 wkCmd.ExecuteNonQuery()
 
                                 wkSQL = "UPDATE tblCategory SET fldDefault = 1, fldSynced = 0 "
@@ -322,7 +322,7 @@ Partial Public Class frm_Main
                                     wkSQL &= e.DataRow(6).ToString & "'"
                                 End If
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd.CommandText = wkSQL
                                 wkCmd.ExecuteNonQuery()
 
                                 wkTrans.Commit()
@@ -372,7 +372,7 @@ Partial Public Class frm_Main
                                         ' switch to default category first
                                         Dim wkSQL As String = "SELECT fldCategoryName FROM tblCategory WHERE fldDefault = 1"
 
-                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase)
+                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                         ' The default category's name replaces the deleted
                                         ' category's name (column 1) in list entries and articles.
                                         Dim wkDefaultCat As String = wkCommand.ExecuteScalar.ToString
@@ -474,7 +474,7 @@ Partial Public Class frm_Main
                                 ' transaction. Any exception rolls back both updates.
                                 Dim wkSQL As String = "UPDATE tblMarkets SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                 wkCmd.ExecuteNonQuery()
 
                                 wkSQL = "UPDATE tblMarkets SET fldDefault = 1, fldSynced = 0 "
@@ -486,7 +486,7 @@ Partial Public Class frm_Main
                                     wkSQL &= e.DataRow(6).ToString & "'"
                                 End If
 
-                                wkCmd = New SqlCeCommand(wkSQL, intConDatabase)
+                                wkCmd.CommandText = wkSQL
                                 wkCmd.ExecuteNonQuery()
 
                                 wkTrans.Commit()
@@ -538,7 +538,7 @@ Partial Public Class frm_Main
                                         ' switch to default market first
                                         Dim wkSQL As String = "SELECT fldMarketName FROM tblMarkets WHERE fldDefault = 1"
 
-                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase)
+                                        wkCommand = New SqlCeCommand(wkSQL, intConDatabase, wkTrans)
                                         ' The default market's name replaces the deleted market's
                                         ' name (column 1) in list entries and article market
                                         ' fields.
