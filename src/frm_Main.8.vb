@@ -409,8 +409,10 @@ Partial Public Class frm_Main
       End If
       e.Cancel = True
     Else
-      ' Outside the Cart section, closing first performs Back.
+      ' Outside the Cart section, closing first performs Back. A page shows the ok button
+      ' instead of the minimize box, and its close is cancelled, so ok goes back.
       If wkCurrSection <> Sections.Cart Then
+        e.Cancel = Not Me.MinimizeBox
         cmdChoiceBack.PerformClick()
         Me.MinimizeBox = True
       End If
@@ -438,6 +440,7 @@ Partial Public Class frm_Main
               intTransaction = intConDatabase.BeginTransaction()
               Dim tmpSQL As String = "SELECT * FROM tblLists WHERE fldListGuid = '" & Replace(CStr(e.DataRow(5)), "'", "''") & "'"
               tmpCom = New SqlCeCommand(tmpSQL, intConDatabase)
+              tmpCom.Transaction = intTransaction
               tmpRead = tmpCom.ExecuteReader
               Dim tmpName As String
               Dim tmpFavGuid As String
@@ -468,8 +471,8 @@ Partial Public Class frm_Main
                 ' favourite's guid.
                 tmpSQL = tmpSQL & tmpFavGuid & "', '" & tmpRead("fldCat").ToString.Replace("'", "''") & "', '"
                 tmpSQL = tmpSQL & tmpRead("fldUnity").ToString.Replace("'", "''") & "', '" & tmpRead("fldArt").ToString.Replace("'", "''") & "', '"
-                tmpSQL = tmpSQL & tmpRead("fldMarket").ToString.Replace("'", "''") & "', " & tmpRead("fldPrice").ToString & ", "
-                tmpSQL = tmpSQL & tmpRead("fldQuantity").ToString & ")"
+                tmpSQL = tmpSQL & tmpRead("fldMarket").ToString.Replace("'", "''") & "', " & DBaseHandling.MakeDBMoney(tmpRead("fldPrice").ToString) & ", "
+                tmpSQL = tmpSQL & DBaseHandling.MakeDBMoney(tmpRead("fldQuantity").ToString) & ")"
                 tmpCom.CommandText = tmpSQL
                 tmpCom.ExecuteNonQuery()
               End While
@@ -481,11 +484,17 @@ Partial Public Class frm_Main
               tmpCom.Dispose()
             Catch exCe As SqlCeException
               MessageBox.Show(.getMessage("msgErr_MakeFav"), .getMessage("msgCapt_Error"))
-              intTransaction.Rollback()
-              intTransaction.Dispose()
-              tmpRead.Close()
-              tmpRead.Dispose()
-              tmpCom.Dispose()
+              If Not tmpRead Is Nothing Then
+                tmpRead.Close()
+                tmpRead.Dispose()
+              End If
+              If Not intTransaction Is Nothing Then
+                intTransaction.Rollback()
+                intTransaction.Dispose()
+              End If
+              If Not tmpCom Is Nothing Then
+                tmpCom.Dispose()
+              End If
             End Try
             ' The choice data reloads after both success and failure.
             LoadChoiceData()

@@ -116,6 +116,7 @@ Public Class ListsTests
         Assert.Equal(0, Scalar("SELECT COUNT(*) FROM tblListContent WHERE fldBilled = 1"))
         Assert.Equal(3D + 1.77D + 9D, Scalar("SELECT SUM(fldSumCat) FROM tblStatistics WHERE fldCat = 'Dairy'"))
         frm.Close()
+        Assert.True(frm.Visible)
         Assert.Equal("", Scalar("SELECT fldLastListGuid FROM tblConfigs"))
     End Sub
 
