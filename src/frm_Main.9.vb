@@ -40,6 +40,7 @@ Partial Public Class frm_Main
                                 sqlString = "SELECT * FROM tblLists " & _
                                             "WHERE fldListGuid = '" & e.DataRow(5) & "'"
                                 sqlCmd1 = New SqlCeCommand(sqlString, intConDatabase)
+                                sqlCmd1.Transaction = transaction
 
                                 Dim liName As String
                                 Dim liGuid As String
@@ -92,11 +93,15 @@ Partial Public Class frm_Main
                                 With modMain.int_pW_LanguageText
                                     MessageBox.Show(.getMessage("msgErr_MakeList"), .getMessage("msgCapt_Error"))
                                 End With
-                                transaction.Rollback()
-                                transaction.Dispose()
-                                dr.Close()
-                                dr.Dispose()
-                                sqlCmd1.Dispose()
+                                If transaction IsNot Nothing Then
+                                    transaction.Rollback()
+                                    transaction.Dispose()
+                                End If
+                                If dr IsNot Nothing Then
+                                    dr.Close()
+                                    dr.Dispose()
+                                End If
+                                If sqlCmd1 IsNot Nothing Then sqlCmd1.Dispose()
 
                             End Try
                         End If
@@ -114,6 +119,7 @@ Partial Public Class frm_Main
                                 sqlString = "SELECT * FROM tblLists " & _
                                             "WHERE fldListGuid = '" & e.DataRow(5) & "'"
                                 sqlCmd1 = New SqlCeCommand(sqlString, intConDatabase)
+                                sqlCmd1.Transaction = transaction
 
                                 Dim liName As String
                                 Dim liGuid As String
@@ -162,8 +168,8 @@ Partial Public Class frm_Main
                                                 "'" & dr("fldUnity").ToString.Replace("'", "''") & "', " & _
                                                 "'" & dr("fldArt").ToString.Replace("'", "''") & "', " & _
                                                 "'" & dr("fldMarket").ToString.Replace("'", "''") & "', " & _
-                                                dr("fldPrice").ToString & ", " & _
-                                                dr("fldQuantity").ToString & ")"
+                                                DBaseHandling.MakeDBMoney(dr("fldPrice").ToString) & ", " & _
+                                                DBaseHandling.MakeDBMoney(dr("fldQuantity").ToString) & ")"
                                     sqlCmd1.CommandText = sqlString
                                     sqlCmd1.ExecuteNonQuery()
                                 Loop
@@ -178,11 +184,15 @@ Partial Public Class frm_Main
                                 With modMain.int_pW_LanguageText
                                     MessageBox.Show(.getMessage("msgErr_MakeList"), .getMessage("msgCapt_Error"))
                                 End With
-                                transaction.Rollback()
-                                transaction.Dispose()
-                                dr.Close()
-                                dr.Dispose()
-                                sqlCmd1.Dispose()
+                                If transaction IsNot Nothing Then
+                                    transaction.Rollback()
+                                    transaction.Dispose()
+                                End If
+                                If dr IsNot Nothing Then
+                                    dr.Close()
+                                    dr.Dispose()
+                                End If
+                                If sqlCmd1 IsNot Nothing Then sqlCmd1.Dispose()
 
                             End Try
                         End If
@@ -199,6 +209,7 @@ Partial Public Class frm_Main
                 If lstViewform.ShowDialog = DialogResult.OK Then
                     Me.LoadChoiceData()
                 End If
+                lstViewform.Dispose()
 
             Case 4 ' Remove list
 
@@ -295,6 +306,7 @@ Partial Public Class frm_Main
         If lstViewform.ShowDialog = DialogResult.OK Then
             Me.LoadChoiceData()
         End If
+        lstViewform.Dispose()
         lstViewform = Nothing
 
     End Sub
@@ -308,6 +320,7 @@ Partial Public Class frm_Main
         If lstViewform.ShowDialog = DialogResult.OK Then
             Me.LoadChoiceData()
         End If
+        lstViewform.Dispose()
         lstViewform = Nothing
 
     End Sub
