@@ -149,7 +149,7 @@ Public Class frm_Markets
                             'Set all other defaults to 0
                             strSQL = "UPDATE tblMarkets SET fldDefault = 0, " & _
                                 "fldSynced = 0 WHERE fldDefault = 1"
-                            rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase)
+                            rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase, transact)
                             rs.ExecuteNonQuery()
                         End If
                         strSQL = "UPDATE tblMarkets SET fldMarketName = '"
@@ -160,7 +160,7 @@ Public Class frm_Markets
                         strSQL = strSQL & chbxDefault.CheckState & ", fldTimeStamp = "
                         strSQL = strSQL & "GetDate(), fldSynced = 0 WHERE fldMarketGuid = '"
                         strSQL = strSQL & Replace(strUID, "'", "''") & "'"
-                        rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase)
+                        rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase, transact)
                         rs.ExecuteNonQuery()
                         'If the name has changed, update the tblCatOrder table to
                         'reflect this change and insert delete commands to delete
@@ -258,14 +258,14 @@ Public Class frm_Markets
                             'Set all other defaults to 0
                             strSQL = "UPDATE tblMarkets SET fldDefault = 0, " & _
                                 "fldSynced = 0 WHERE fldDefault = 1"
-                            rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase)
+                            rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase, transact)
                             rs.ExecuteNonQuery()
                         End If
                         strSQL = "INSERT INTO tblMarkets (fldMarketName, fldMarketDescr, fldDefault) VALUES ('"
                         strSQL = strSQL & txtMarketName.Text.Replace("'", "''") & "', '"
                         strSQL = strSQL & txtMarketDescr.Text.Replace("'", "''") & "', "
                         strSQL = strSQL & chbxDefault.CheckState & ")"
-                        rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase)
+                        rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase, transact)
                         rs.ExecuteNonQuery()
                         transact.Commit()
                         transact.Dispose()
@@ -274,6 +274,7 @@ Public Class frm_Markets
                         strSQL = strSQL & txtMarketName.Text.Replace("'", "''") & "'"
                         rs = New SqlServerCe.SqlCeCommand(strSQL, modMain.intConDatabase)
                         strUID = rs.ExecuteScalar.ToString
+                        txtMarketName.Tag = txtMarketName.Text
                         Return True
                     Catch sqlExc As SqlServerCe.SqlCeException
                         If sqlExc.HResult = -2147217873 Then
