@@ -146,10 +146,10 @@ Public Class frm_Price
         Try
             ' AllowDecimalPoint accepts only digits and the current culture's decimal separator. A
             ' sign or a thousands separator makes Parse throw, so the error message is shown.
-            Decimal.Parse(txtQuant.Text, Globalization.NumberStyles.AllowDecimalPoint)
             If txtQuant.Text = "" Then
                 txtQuant.Text = "1"
             End If
+            Decimal.Parse(txtQuant.Text, Globalization.NumberStyles.AllowDecimalPoint)
             txtQuant.Tag = DBaseHandling.MakeDBMoney(txtQuant.Text)
         Catch err As Exception
 
@@ -409,24 +409,24 @@ Public Class frm_Price
     Private Sub ButtonEx1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonEx1.GotFocus
         Try
             If ActBox Is txtOnePrice Then
-                If txtTotalPrice.Text = "" Then
-                    txtTotalPrice.Text = CStr(0)
+                If txtOnePrice.Text = "" Then
+                    txtOnePrice.Text = CStr(0)
                 End If
                 txtTotalPrice.Text = DBaseHandling.GetLocalMoney(CStr(CDbl(txtQuant.Text) * CDbl(txtOnePrice.Text)), False, True, False)
             End If
 
             If ActBox Is txtQuant Then
                 If txtQuant.Text = "" Then
-                    ' On this path an empty quantity becomes 0, not 1.
-                    txtQuant.Text = CStr(0)
+                    ' On this path an empty quantity becomes 1.
+                    txtQuant.Text = CStr(1)
                 End If
                 lblTotalPrice.Text = DBaseHandling.GetLocalMoney(txtQuant.Text, False, False, False) & " " & wkUnity & " " & intCurrency & ":"
                 txtTotalPrice.Text = DBaseHandling.GetLocalMoney(CStr(CDbl(txtQuant.Text) * CDbl(txtOnePrice.Text)), False, True, False)
             End If
 
             If ActBox Is txtTotalPrice Then
-                If txtOnePrice.Text = "" Then
-                    txtOnePrice.Text = CStr(0)
+                If txtTotalPrice.Text = "" Then
+                    txtTotalPrice.Text = CStr(0)
                 End If
                 txtOnePrice.Text = DBaseHandling.GetLocalMoney(CStr(CDbl(txtTotalPrice.Text) / CDbl(txtQuant.Text)), False, True, False)
             End If
