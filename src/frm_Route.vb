@@ -60,6 +60,7 @@ Public Class frm_Route
             rw(0) = rdr("fldCategoryName") : rw(1) = CInt(19)
             ladvCategory.DataRows.Add(rw)
         Loop
+        rdr.Dispose()
 
         strSQL = "SELECT * FROM tblCatOrder WHERE fldMarket = @market ORDER BY fldCatOrder"
         rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
@@ -92,6 +93,7 @@ Public Class frm_Route
             ' left the list disappear from the table.
             strSQL = "DELETE FROM tblCatOrder WHERE fldMarket = @market"
             rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
+            rs.Transaction = myTrans
             rs.Parameters.Add(New SqlServerCe.SqlCeParameter("@market", strUID))
             rs.ExecuteNonQuery()
 
@@ -117,6 +119,7 @@ Public Class frm_Route
                 ' 2. LoadData reads the order back by this column.
                 strSQL = strSQL & ladvCatSort.DataRows.IndexOf(rw) & ")"
                 rs = New SqlServerCe.SqlCeCommand(strSQL, intConDatabase)
+                rs.Transaction = myTrans
                 rs.Parameters.Add(New SqlServerCe.SqlCeParameter("@market", strUID))
                 rs.Parameters.Add(New SqlServerCe.SqlCeParameter("@cat", cat))
                 rs.ExecuteNonQuery()
@@ -186,6 +189,8 @@ Public Class frm_Route
         CType(ladvCategory.Templates(0).CellTemplates(1), Resco.Controls.ImageCell).ImageList = _
             CType(frmMain.lstimg16, ImageList)
         CType(ladvCategory.Templates(1).CellTemplates(1), Resco.Controls.ImageCell).ImageList = _
+            CType(frmMain.lstimg16, ImageList)
+        CType(ladvCatSort.Templates(0).CellTemplates(0), Resco.Controls.ImageCell).ImageList = _
             CType(frmMain.lstimg16, ImageList)
         CType(ladvCatSort.Templates(1).CellTemplates(0), Resco.Controls.ImageCell).ImageList = _
             CType(frmMain.lstimg16, ImageList)
@@ -268,10 +273,12 @@ Public Class frm_Route
 
     Private Sub cmdDownAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDownAll.Click
         Dim rw, rw1 As Resco.Controls.Row
+        Dim intIndex As Integer = ladvCatSort.DataRows.IndexOf(ladvCatSort.SelectedRow) + 1
         For Each rw In ladvCategory.DataRows
             rw1 = New Resco.Controls.Row(0, 1, 2)
             rw1(0) = CType(17, Integer) : rw1(1) = rw(0)
-            ladvCatSort.InsertRow(rw1, ladvCatSort.DataRows.IndexOf(ladvCatSort.SelectedRow) + 1)
+            ladvCatSort.InsertRow(rw1, intIndex)
+            intIndex += 1
         Next
         ' The list is cleared after the loop, because removing rows inside the For Each would
         ' break the enumeration.
@@ -336,6 +343,7 @@ Public Class frm_Route
             rw = New Resco.Controls.Row(0, 1, 2) : rw(1) = CInt(19) : rw(0) = frm.txtCatName.Text
             ladvCategory.DataRows.Add(rw)
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub GetHelp()

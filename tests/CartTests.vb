@@ -156,6 +156,17 @@ Public Class CartTests
         Assert.EndsWith("Corner Shop", Header)
         Assert.Equal("Baking", Scalar("SELECT fldCat FROM tblCatOrder WHERE fldMarket = 'Corner Shop' AND fldCatOrder = 1"))
         Assert.Equal("Dairy Butter Milk Baking Bought", Shown(frm))
+
+        Scalar("INSERT INTO tblCategory (fldCategoryName) VALUES ('Fruit')")
+        Dim Rest As String = "", Moved As String = ""
+        WhenShown(Of frm_Route)(Sub(dlg)
+                                    Rest = String.Join(" ", dlg.ladvCategory.DataRows.Cast(Of Row)().Select(Function(r) CStr(r(0))))
+                                    dlg.cmdDownAll.PerformClick()
+                                    Moved = String.Join(" ", dlg.ladvCatSort.DataRows.Cast(Of Row)().Select(Function(r) CStr(r(1))))
+                                    dlg.Close()
+                                End Sub)
+        frm.cmdNavigatorSet.PerformClick()
+        Assert.Contains(Rest, Moved)
     End Sub
 
     <Fact>
