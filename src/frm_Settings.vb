@@ -95,8 +95,9 @@ Public Class frm_Settings
 
             ' The table is updated before the globals, so if ExecuteNonQuery throws, the in-memory
             ' settings stay unchanged.
-            Dim rsUpdate As New SqlCeCommand(sbSQL, intConDatabase)
-            rsUpdate.ExecuteNonQuery()
+            Using rsUpdate As New SqlCeCommand(sbSQL, intConDatabase)
+                rsUpdate.ExecuteNonQuery()
+            End Using
 
             WithMoney = CType(.Items("cbxPrices"), Resco.Controls.itemComboBox).SelectedIndex
             PlaySound = CType(.Items("cbxMenSound"), Resco.Controls.itemComboBox).SelectedIndex
