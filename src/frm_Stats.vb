@@ -358,7 +358,7 @@ Public Class frm_Stats
 
                                 Try
                                     sqlStr = "DELETE FROM tblStatistics WHERE fldYear = @Year"
-                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase)
+                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase, sTrans)
                                     sqlComm.Parameters.Add(New SqlCeParameter("@Year", e.DataRow.Item(0)))
 
                                     sqlComm.ExecuteNonQuery()
@@ -390,7 +390,7 @@ Public Class frm_Stats
 
                                 Try
                                     sqlStr = "DELETE FROM tblStatistics WHERE fldYear = @Year AND fldMonth = @Month"
-                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase)
+                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase, sTrans)
                                     ' Items 4 and 5 are used because item 0 holds the formatted
                                     ' month text.
                                     sqlComm.Parameters.Add(New SqlCeParameter("@Year", e.DataRow.Item(4)))
@@ -428,7 +428,7 @@ Public Class frm_Stats
 
                                 Try
                                     sqlStr = "DELETE FROM tblStatistics WHERE fldCat = @Cat"
-                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase)
+                                    sqlComm = New SqlCeCommand(sqlStr, intConDatabase, sTrans)
                                     sqlComm.Parameters.Add(New SqlCeParameter("@Cat", e.DataRow.Item(0).ToString))
 
                                     sqlComm.ExecuteNonQuery()
@@ -540,6 +540,8 @@ Public Class frm_Stats
                             sqlRead = sqlCmd.ExecuteReader
                         Catch ex As SqlCeException
                             MessageBox.Show(ex.Message)
+                            sqlCmd.Dispose()
+                            Exit Sub
                         End Try
 
                         While sqlRead.Read
