@@ -163,7 +163,7 @@ Public Class frm_Unity
                     ' The old default is cleared before this row is written. Only the unit being
                     ' saved ends up with fldDefault = 1.
                     strQuery = "UPDATE tblUnity SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
-                    rs = New SqlCeCommand(strQuery, intConDatabase)
+                    rs = New SqlCeCommand(strQuery, intConDatabase, trnsSQL)
                     rs.ExecuteNonQuery()
                 End If
 
@@ -174,7 +174,7 @@ Public Class frm_Unity
                     ", fldDefault = " & _
                     CType(chbxDefault.CheckState(), String) & ", fldTimeStamp = " & _
                     "GetDate(), fldSynced = 0 WHERE fldUnityGuid = @UnityGuid"
-                rs = New SqlCeCommand(strQuery, intConDatabase)
+                rs = New SqlCeCommand(strQuery, intConDatabase, trnsSQL)
                 rs.Parameters.Add(New SqlCeParameter("@UnityName", txtUnityShort.Text))
                 rs.Parameters.Add(New SqlCeParameter("@UnityDescr", txtUnityName.Text))
                 rs.Parameters.Add(New SqlCeParameter("@UnityGuid", strUID))
@@ -250,7 +250,7 @@ Public Class frm_Unity
                 ' Defaultbit löschen
                 If chbxDefault.Checked Then
                     strQuery = "UPDATE tblUnity SET fldDefault = 0, fldSynced = 0 WHERE fldDefault = 1"
-                    rs = New SqlCeCommand(strQuery, intConDatabase)
+                    rs = New SqlCeCommand(strQuery, intConDatabase, trnsSQL)
                     rs.ExecuteNonQuery()
                 End If
 
@@ -259,7 +259,7 @@ Public Class frm_Unity
                      "@UnityName, " & _
                      "@UnityDescr, " & _
                      CType(chbxDefault.CheckState(), String) & ")"
-                rs = New SqlCeCommand(strQuery, intConDatabase)
+                rs = New SqlCeCommand(strQuery, intConDatabase, trnsSQL)
                 rs.Parameters.Add(New SqlCeParameter("@UnityName", txtUnityShort.Text))
                 rs.Parameters.Add(New SqlCeParameter("@UnityDescr", txtUnityName.Text))
                 rs.ExecuteNonQuery()
