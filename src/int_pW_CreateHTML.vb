@@ -60,11 +60,11 @@ Public Class int_pW_CreateHTML
                     ' prtLines + 2 in rowZwSumme) and two more for the end. For example, 100 items
                     ' and 5 groups give 100 + 10 + 2 = 112 lines.
                     wkLinesTotal = wkCounter + (wkCounterGroup * 2) + 2
-                    ' The Double quotient is rounded to an Integer. For example, 112 / 55 = 2.04
-                    ' gives 2 pages, and 30 / 55 = 0.55 gives 1. The header prints this number as
+                    ' The Double quotient is rounded up to an Integer. For example, 112 / 55 = 2.04
+                    ' gives 3 pages, and 30 / 55 = 0.55 gives 1. The header prints this number as
                     ' the "of" part of "page x/y".
-                    wkPagesTotal = wkLinesTotal / wkLines
-                    ' Below half a page the quotient rounds to 0, so at least one page is forced.
+                    wkPagesTotal = CInt(Math.Ceiling(wkLinesTotal / wkLines))
+                    ' If the result is 0, at least one page is forced.
                     If wkPagesTotal = 0 Then wkPagesTotal = 1
                     Cursor.Current = Cursors.WaitCursor
                     selectedVorlage = "\prtDinA4P.htm"
@@ -76,15 +76,15 @@ Public Class int_pW_CreateHTML
                     ' append mode, so all generated HTML follows the template's content.
                     File.Delete(fDest)
                     File.Copy(fSource, fDest)
-                    ' This must be opened only after the copy. Append mode (True) keeps the
-                    ' template text in the file.
-                    Dim objWriter As New System.IO.StreamWriter(dlgSave.FileName, True)
                     'Info Page 1
                     If IncludeInfo = True Then createHTMLPage1()
                     'write report body
                     createHTMLBody()
                     'write trailer
                     createHTMLTrailer()
+                    ' This must be opened only after the copy. Append mode (True) keeps the
+                    ' template text in the file.
+                    Dim objWriter As New System.IO.StreamWriter(dlgSave.FileName, True)
                     'create file from stringbuilder
                     objWriter.Write(sbED)
                     objWriter.Close()
@@ -93,6 +93,8 @@ Public Class int_pW_CreateHTML
                     msgBoxReportCreated = msgBoxReportCreated.Replace("FILENAME", dlgSave.FileName)
                     MessageBox.Show(msgBoxReportCreated, "Info", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
                 Catch ex As Exception
+                    Cursor.Current = Cursors.Default
+                    MessageBox.Show(ex.Message, "Info", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 End Try
             Else
                 ' This is reached when checkCounter finds no rows for the list or the count query
@@ -220,7 +222,7 @@ Public Class int_pW_CreateHTML
         sbED.Append(ControlChars.CrLf)
         sbED.Append("</tr>")
         sbED.Append(ControlChars.CrLf)
-        sbED.Append("</td>")
+        sbED.Append("</table>")
         sbED.Append(ControlChars.CrLf)
     End Sub
     ''' <summary>
@@ -525,9 +527,15 @@ Public Class int_pW_CreateHTML
             strSQL = "Select count(*) from " & "tblListContent" & " where " & "fldListGuid" & " = @ListGuid" & " group by " & sqlGroupBy
             sqlCmd = New SqlCeCommand(strSQL, DBaseHandling.conDatabase)
             sqlCmd.Parameters.Add(New SqlCeParameter("@ListGuid", strList))
-            ' ExecuteScalar returns the first column of the first row of the grouped result. On
+            ' Each row of the grouped result is one group, so the rows are counted. On
             ' SqlCeException wkCounterGroup keeps its value.
-            wkCounterGroup = CInt(sqlCmd.ExecuteScalar.ToString)
+            Dim grpCount As Integer = 0
+            Dim sqlReader As SqlCeDataReader = sqlCmd.ExecuteReader()
+            While sqlReader.Read()
+                grpCount = grpCount + 1
+            End While
+            sqlReader.Close()
+            wkCounterGroup = grpCount
         Catch ex As SqlCeException
         End Try
         Return True
