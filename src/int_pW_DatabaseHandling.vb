@@ -13,7 +13,9 @@ Public Class int_pW_DatabaseHandling
         If swDBEventEnabled = True Then
             If conDatabase.State = ConnectionState.Broken Then
                 conDatabase.Close()
-                conDatabase.Open()
+                If conDatabase.State = ConnectionState.Closed Then
+                    conDatabase.Open()
+                End If
             ElseIf conDatabase.State = ConnectionState.Closed Then
                 conDatabase.Open()
             End If
@@ -39,7 +41,9 @@ Public Class int_pW_DatabaseHandling
     End Sub
 
     Private Sub InitHandler()
-        AddHandler conDatabase.StateChange, AddressOf OnStatusChanged
+        If conDatabase IsNot Nothing Then
+            AddHandler conDatabase.StateChange, AddressOf OnStatusChanged
+        End If
     End Sub
 
 #Region " GUID "
@@ -294,7 +298,9 @@ Public Class int_pW_DatabaseHandling
             Return True
         Catch sqlExc As SqlCeException
             MessageBox.Show(sqlExc.Message)
-            conDatabase.Close()
+            If conDatabase IsNot Nothing Then
+                conDatabase.Close()
+            End If
             System.IO.File.Delete(AppPath() & "\dbShop2Go.sdf")
             Return False
         End Try
@@ -441,10 +447,10 @@ Public Class int_pW_DatabaseHandling
             conCommand.CommandText = strSQL
             conCommand.ExecuteNonQuery()
 
-            ' At this point two lists exist. The newest fldTimeStamp is expected to be the sample
-            ' list just inserted, because its Guid comes from the NewID() default and is not known
-            ' otherwise.
-            strSQL = "SELECT fldListGuid FROM tblLists ORDER BY fldTimeStamp DESC"
+            ' At this point two lists exist. The sample list just inserted is the only one with
+            ' fldDefault 0, and it is selected that way because its Guid comes from the NewID()
+            ' default and is not known otherwise.
+            strSQL = "SELECT fldListGuid FROM tblLists WHERE fldDefault = 0"
             conCommand.CommandText = strSQL
             Dim strListGuid As String = conCommand.ExecuteScalar.ToString
 
@@ -578,6 +584,7 @@ Public Class int_pW_DatabaseHandling
             conTrans = DBaseHandling.conDatabase.BeginTransaction
             Dim conCommand As New SqlCeCommand()
             conCommand.Connection = DBaseHandling.conDatabase
+            conCommand.Transaction = conTrans
             Dim strSQL As String
 
             '1. Änderungen an der Tabelle tblConfigs vornehmen
@@ -661,7 +668,8 @@ Public Class int_pW_DatabaseHandling
                     strSQL = strSQL & "', fldTimeStamp = GetDate() WHERE fldID = 0"
                     conCommand.CommandText = strSQL
                     conCommand.ExecuteNonQuery()
-                ElseIf Daten("fldListID").ToString = strLastID Then
+                End If
+                If Daten("fldListID").ToString = strLastID Then
                     'Zuletzt benutzte Einkaufsliste eintragen
                     strSQL = "UPDATE tblConfigs SET fldLastListGuid = '" & Daten("fldListGuid").ToString
                     strSQL = strSQL & "', fldTimeStamp = GetDate() WHERE fldID = 0"
