@@ -102,7 +102,7 @@ Public Class int_pW_Exchange
                                         sqlInsertList &= "0, GetDate())"
                                     End If
 
-                                    ExecuteBound(cmdOtherDB, sqlInsertList, drListContent.Item("fldSumBrutto").ToString())
+                                    ExecuteBound(cmdOtherDB, sqlInsertList, DBaseHandling.MakeDBMoney(drListContent.Item("fldSumBrutto").ToString))
 
                                     Dim sqlGetListguid As String = "SELECT fldListGuid FROM tblLists ORDER BY fldTimeStamp DESC"
                                     cmdOtherDB.CommandText = sqlGetListguid
@@ -112,7 +112,7 @@ Public Class int_pW_Exchange
                                     ListNameNew += 1
                                 End If
 
-                            Catch ex As Exception
+                            Catch ex As SqlCeException When ex.NativeError = 25016
                                 ListNameNew += 1
 
                             End Try
@@ -253,11 +253,12 @@ Public Class int_pW_Exchange
 
             Dim sqlSumBrutto As String = "SELECT SUM(fldPrice * fldQuantity) AS SumBrutto FROM tblListContent WHERE fldListGuid = '" & CreateNewListGuid & "'"
             cmdOtherDB.CommandText = sqlSumBrutto
-            Dim SumBrutto As String = cmdOtherDB.ExecuteScalar.ToString()
+            Dim SumBrutto As Object = cmdOtherDB.ExecuteScalar()
+            If SumBrutto Is Nothing OrElse IsDBNull(SumBrutto) Then SumBrutto = 0D
 
             'neu einlesen
-            Dim sqlUpdateSumBrutto As String = "UPDATE tblLists SET fldSumBrutto = " & SumBrutto & ", fldSynced = 0 WHERE fldListGuid = '" & CreateNewListGuid & "'"
-            cmdOtherDB.CommandText = sqlUpdateSumBrutto : cmdOtherDB.ExecuteNonQuery()
+            Dim sqlUpdateSumBrutto As String = "UPDATE tblLists SET fldSumBrutto = @p0, fldSynced = 0 WHERE fldListGuid = '" & CreateNewListGuid & "'"
+            ExecuteBound(cmdOtherDB, sqlUpdateSumBrutto, SumBrutto)
 
             If MessageBox.Show(int_pW_LanguageText.getMessage("msgInf_DelImpFile"), int_pW_LanguageText.getMessage("msgCapt_ImpList"), _
                     MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
@@ -415,11 +416,12 @@ Public Class int_pW_Exchange
 
             Dim sqlSumBrutto As String = "SELECT SUM(fldPrice * fldQuantity) AS SumBrutto FROM tblListContent WHERE fldListGuid = '" & CreateNewListGuid & "'"
             cmdOtherDB.CommandText = sqlSumBrutto
-            Dim SumBrutto As String = cmdOtherDB.ExecuteScalar.ToString()
+            Dim SumBrutto As Object = cmdOtherDB.ExecuteScalar()
+            If SumBrutto Is Nothing OrElse IsDBNull(SumBrutto) Then SumBrutto = 0D
 
             'neu einlesen
-            Dim sqlUpdateSumBrutto As String = "UPDATE tblLists SET fldSumBrutto = " & SumBrutto & ", fldSynced = 0 WHERE fldListGuid = '" & CreateNewListGuid & "'"
-            cmdOtherDB.CommandText = sqlUpdateSumBrutto : cmdOtherDB.ExecuteNonQuery()
+            Dim sqlUpdateSumBrutto As String = "UPDATE tblLists SET fldSumBrutto = @p0, fldSynced = 0 WHERE fldListGuid = '" & CreateNewListGuid & "'"
+            ExecuteBound(cmdOtherDB, sqlUpdateSumBrutto, SumBrutto)
 
 
             If MessageBox.Show(int_pW_LanguageText.getMessage("msgInf_DelImpFile"), int_pW_LanguageText.getMessage("msgCapt_ImpList"), _
