@@ -67,14 +67,19 @@ Public Class int_pW_Import
         Dim strSQL As String
 
         'Open MDB and Copy Data to DataSet
-        strSQL = "SELECT * FROM tblMarket"
-        dAdapter = New AdoceDataAdapter(strSQL, conDBAccess)
-        ' Both source tables are read completely into memory before anything is written.
-        dAdapter.Fill(dSet, "tblMarket")
+        Try
+            strSQL = "SELECT * FROM tblMarket"
+            dAdapter = New AdoceDataAdapter(strSQL, conDBAccess)
+            ' Both source tables are read completely into memory before anything is written.
+            dAdapter.Fill(dSet, "tblMarket")
 
-        strSQL = "SELECT * FROM tblArticle"
-        dAdapter = New AdoceDataAdapter(strSQL, conDBAccess)
-        dAdapter.Fill(dSet, "tblArticle")
+            strSQL = "SELECT * FROM tblArticle"
+            dAdapter = New AdoceDataAdapter(strSQL, conDBAccess)
+            dAdapter.Fill(dSet, "tblArticle")
+        Finally
+            'Close Access
+            conDBAccess.Close()
+        End Try
 
         'Insert new Markets to pW DB
         Dim ActiveTransaction As SqlCeTransaction
@@ -99,14 +104,14 @@ Public Class int_pW_Import
                     ' Single quotes are doubled for the SQL literal, e.g. O'Neil becomes O''Neil.
                     strSQL &= strName.Replace("'", "''") & "'"
 
-                    conCommand = New SqlCeCommand(strSQL, conDatabase)
+                    conCommand = New SqlCeCommand(strSQL, conDatabase, ActiveTransaction)
 
                     If conCommand.ExecuteScalar = Nothing Then
                         strSQL = "INSERT INTO tblMarkets (fldMarketName, fldMarketDescr)"
                         strSQL &= " VALUES ('"
                         strSQL &= strName.Replace("'", "''")
                         strSQL &= "', 'Lite-Import')"
-                        conCommand = New SqlCeCommand(strSQL, conDatabase)
+                        conCommand = New SqlCeCommand(strSQL, conDatabase, ActiveTransaction)
                         conCommand.ExecuteNonQuery()
 
                         MarketCount += 1
@@ -119,7 +124,10 @@ Public Class int_pW_Import
             For Each row In dSet.Tables("tblArticle").Rows
                 ' Looks up the article's preferred shop by ID in the lite table. The same suffix
                 ' stripping keeps the name equal to the one imported above.
-                Dim strMarket As String = dSet.Tables("tblMarket").Select("fldMarketID = '" & row("fldPrefMarketID") & "'")(0)("fldMarketName").ToString
+                Dim foundMarkets As DataRow() = dSet.Tables("tblMarket").Select("fldMarketID = '" & row("fldPrefMarketID") & "'")
+                Dim strMarket As String = ""
+                If foundMarkets.Length > 0 Then strMarket = foundMarkets(0)("fldMarketName").ToString
+                strMarket = strMarket.TrimStart(" ")
                 strMarket = strMarket.Replace(" (NonFood)", "")
                 strMarket = strMarket.Replace(" (Food)", "")
 
@@ -128,7 +136,7 @@ Public Class int_pW_Import
                     strSQL = "SELECT fldArticleName FROM tblArticle WHERE fldArticleName = '"
                     strSQL &= row("fldArticleName").ToString.Replace("'", "''") & "'"
 
-                    conCommand = New SqlCeCommand(strSQL, conDatabase)
+                    conCommand = New SqlCeCommand(strSQL, conDatabase, ActiveTransaction)
 
                     ' Articles match by exact name only, and existing names are skipped.
                     If conCommand.ExecuteScalar = Nothing Then
@@ -137,7 +145,7 @@ Public Class int_pW_Import
                         Dim strMarketInfo As String
 
                         strSQL = "SELECT fldCategoryName FROM tblCategory WHERE fldDefault = 1"
-                        conCommand = New SqlCeCommand(strSQL, conDatabase)
+                        conCommand = New SqlCeCommand(strSQL, conDatabase, ActiveTransaction)
                         ' Category and unit always come from the rows marked fldDefault = 1.
                         strCatInfo = conCommand.ExecuteScalar.ToString
 
@@ -187,8 +195,6 @@ Public Class int_pW_Import
                 End Try
             Next row
 
-            'Close Access
-            conDBAccess.Close()
             'Transaction COMMIT
             ActiveTransaction.Commit()
             'Clean up Objects
@@ -214,11 +220,13 @@ Public Class int_pW_Import
 
     Private Function GetKey() As String
         ' Returns an empty string when the key is absent, and otherwise the InstallDir value.
-        Dim ThisKey As OpenNETCF.Win32.RegistryKey = OpenNETCF.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\Apps\\cylaRia Shop2Go_Lite", False)
+        Dim ThisKey As OpenNETCF.Win32.RegistryKey = OpenNETCF.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Apps\cylaRia Shop2Go_Lite", False)
         If ThisKey Is Nothing Then
             Return ""
         Else
-            Return ThisKey.GetValue("InstallDir")
+            Dim InstallDir As String = ThisKey.GetValue("InstallDir")
+            ThisKey.Close()
+            Return InstallDir
         End If
     End Function
 End Class

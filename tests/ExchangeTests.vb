@@ -119,7 +119,7 @@ Public Class ExchangeTests
             Assert.Equal(ConnectionState.Open, intConDatabase.State)
             Assert.Equal("Lite-Import", Scalar("SELECT fldMarketDescr FROM tblMarkets WHERE fldMarketName = 'Kiosk'"))
             Assert.Equal(1, Scalar("SELECT COUNT(*) FROM tblArticle WHERE fldArticleName = 'Tea' AND fldCat = 'Other' AND fldUnity = 'pc' AND fldPrefMarket = 'Kiosk' AND fldBestMarket = 'Kiosk'"))
-            Assert.Equal("Any", Scalar("SELECT fldPrefMarket FROM tblArticle WHERE fldArticleName = 'Soap'"))
+            Assert.Equal("Not Allocated", Scalar("SELECT fldPrefMarket FROM tblArticle WHERE fldArticleName = 'Soap'"))
         Finally
             IO.File.Delete(IO.Path.Combine(AppPath(), "shop2golite.cdb"))
         End Try
