@@ -137,6 +137,9 @@ Module modMain
         Dim srcRect As New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height)
         'and at last - draw your bitmap to the ret bitmap: 
         grp.DrawImage(bmp, srcRect, 0, 0, bmp.Width, bmp.Height, System.Drawing.GraphicsUnit.Pixel, imgattr)
+        grp.Dispose()
+        bg.Dispose()
+        imgattr.Dispose()
         'simply return your new bitmap               
         Return ret
 
