@@ -1,6 +1,6 @@
 Imports Resco.Controls
 
-''' <summary>The cart page: markets, groups, prices, ticks, settlement, moves, route, quick add, shop mode (issue 6).</summary>
+''' <summary>The cart page: markets, groups, prices, ticks, settlement, moves, route, quick add, shop mode.</summary>
 Public Class CartTests
 
     ''' <summary>The cart as shown: group headers by name, articles by article name.</summary>

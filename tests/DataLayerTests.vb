@@ -3,7 +3,7 @@ Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>First start of the data, the trial check, texts and money text (issue 2).</summary>
+''' <summary>First start of the data, the trial check, texts and money text.</summary>
 Public Class DataLayerTests
 
     Private Shared Function Scalar(ByVal sql As String) As Object

@@ -1,5 +1,5 @@
 ''' <summary>
-''' List exchange files, the HTML report and the Lite import (issue 3). List exchange and Lite import are
+''' List exchange files, the HTML report and the Lite import. List exchange and Lite import are
 ''' for registered copies only: the tests call the classes as frm_ListImp, frm_createReport and frm_Main do.
 ''' </summary>
 Public Class ExchangeTests

@@ -1,6 +1,6 @@
 Imports Resco.Controls
 
-''' <summary>Lists, favourites and the choice pages (issue 7).</summary>
+''' <summary>Lists, favourites and the choice pages.</summary>
 Public Class ListsTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports Resco.Controls
 
-''' <summary>The dialogs the four menus open, driven from the program's start (issue 8).</summary>
+''' <summary>The dialogs the four menus open, driven from the program's start.</summary>
 Public Class MenuDialogTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports Resco.Controls
 
-''' <summary>The program starts into the cart; the menus, the tool strip, the trial gate (issue 5).</summary>
+''' <summary>The program starts into the cart; the menus, the tool strip, the trial gate.</summary>
 Public Class StartTests
 
     <Fact>
