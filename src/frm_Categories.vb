@@ -35,7 +35,7 @@ Public Class frm_Categories
 #End Region
 
 #Region " Form - Handlers "
-    Private Sub frm_Articles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Categories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MakeToolbar(tbarMain, tbarType.dialog)
         SetCaptions()
         SetColors()
@@ -347,7 +347,7 @@ Public Class frm_Categories
     ''' except Cancel saves first, and a failed save keeps the form open so the input can be
     ''' corrected.
     ''' </summary>
-    Private Sub frm_Unity_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_Categories_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If tbarMain.Buttons(2).Pushed Then
             pnlHelp.Visible = False
             tbarMain.Buttons(2).Pushed = False

@@ -19,7 +19,7 @@ Public Class frm_Database
     End Sub
 
 #Region " Form Functions and Subs "
-    Private Sub frm_Info_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Database_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         pnlHeader.BackColor = wkMenuBackColor
         pnlControl.BackColor = wkBackColor

@@ -39,7 +39,7 @@ Public Class frm_Import
     End Sub
 
 #Region "Form-Events & Methoden"
-    Private Sub frm_Articles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Import_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The first two letters of the culture name, e.g. "de-DE" gives "de" and so the file
         ' S2GData.DE.xml next to the application.
@@ -306,7 +306,7 @@ Public Class frm_Import
 
 #End Region
 
-    Private Sub frm_Route_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_Import_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' Closing while help is open only hides help and keeps the dialog open.
         If tbarMain.Buttons(2).Pushed() Then

@@ -16,7 +16,7 @@ Partial Public Class frm_ListImp
     Dim swLoaded As Boolean = False
 
 #Region " FormProc "
-    Private Sub frm_Info_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_ListImp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         pnlHeader.BackColor = wkMenuBackColor
         pnlControl.BackColor = wkBackColor
         Me.detView.BackColor = wkBackColor
@@ -96,7 +96,7 @@ Partial Public Class frm_ListImp
         Return rtnValue
     End Function
 
-    Private Sub frm_Database_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_ListImp_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The input panel is turned off before the dialog closes so it is not left open over the
         ' calling form.
         If SIP.Enabled = True Then

@@ -332,14 +332,14 @@ Partial Public Class frm_Main
     End Sub
 
 
-    Private Sub frmMain_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ladvCart.MouseDown
+    Private Sub ladvCart_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ladvCart.MouseDown
         point.Y = e.Y
         point.X = e.X
     End Sub
 
     Private Sub ctxLAdvCart_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctxLAdvCart.Popup
         Try
-            ' Selects the row under the last tap stored by frmMain_MouseDown, so the menu acts on
+            ' Selects the row under the last tap stored by ladvCart_MouseDown, so the menu acts on
             ' the tapped row rather than on the previous selection.
             ladvCart.SelectedRow = CType(ladvCart.GetCellAtPoint(point), RowEventArgs).DataRow
             Dim wkItemsCount As Integer = cbxMarketSelect.Items.Count - 1

@@ -51,7 +51,7 @@ Public Class frm_Markets
 #Region " Form Events "
 
     ' Form load
-    Private Sub frm_Articles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Markets_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         modMain.MakeToolbar(tbarMain, modMain.tbarType.dialog)
         SetCaptions()
@@ -343,7 +343,7 @@ Public Class frm_Markets
 
     ''' <summary>
     ''' Setting DialogResult on the modal form starts closing it, and the save happens in the
-    ''' Closing handler. The button indices 0 to 2 are also used in frm_Unity_Closing.
+    ''' Closing handler. The button indices 0 to 2 are also used in frm_Markets_Closing.
     ''' </summary>
     Private Sub tbarMain_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbarMain.ButtonClick
 
@@ -432,7 +432,7 @@ Public Class frm_Markets
 
 #Region " Closing "
 
-    Private Sub frm_Unity_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frm_Markets_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
         'Close help if opened
         If tbarMain.Buttons(2).Pushed = True Then

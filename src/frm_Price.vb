@@ -39,7 +39,7 @@ Public Class frm_Price
 
 #Region " Form Specific Function(s) "
 
-    Private Sub frm_Info_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Price_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Hintergrundfarbe festlegen
         pnlNumBlock.BackColor = wkBackColor
@@ -208,7 +208,7 @@ Public Class frm_Price
         End If
     End Sub
 
-    Private Sub frm_Info_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_Price_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' On Cancel, nothing is validated and the Tag values are not updated. Quantity and Price
         ' keep their previous Tag.
         If Me.DialogResult = Windows.Forms.DialogResult.Cancel Then

@@ -21,7 +21,7 @@ Public Class frm_Route
         End Get
     End Property
 
-    Private Sub frm_Articles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Route_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         MakeToolbar(tbarMain, tbarType.dialog)
 

@@ -22,7 +22,7 @@ Public Class frm_Settings
 
 
 #Region "Form_Event"
-    Private Sub frm_Articles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Settings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MakeToolbar(Me.tbarMain, tbarType.dialog)
     
         tbarMain.Buttons(2).Visible = False
@@ -118,7 +118,7 @@ Public Class frm_Settings
         End Select
     End Sub
 
-    Private Sub frm_Articles_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_Settings_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If SIP.Enabled Then SIP.Enabled = False
         ' Every close except Cancel saves, including a close where DialogResult is still None.
         If Not Me.DialogResult = DialogResult.Cancel Then

@@ -30,7 +30,7 @@ Public Class frm_Settlement
     Private tmpArtCount As Integer
     Dim statDate As Date
 
-    Private Sub frm_Articles_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Settlement_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MakeToolbar(Me.tbarMain, tbarType.dialog)
         SetCaptions()
         SetColors()
@@ -501,7 +501,7 @@ Public Class frm_Settlement
                 End If
         End Select
     End Sub
-    Private Sub frm_Articles_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frm_Settlement_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' While help is shown, closing only hides help and keeps the form open.
         If Me.tbarMain.Buttons(2).Pushed = True Then
             Me.pnlHelp.Visible = False

@@ -49,7 +49,7 @@ Public Class frm_Stats
 
 #End Region
 
-    Private Sub frm_Info_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Stats_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Only button 0 (Back) is acted on in tbarMain_ButtonClick, so buttons 1 to 3 are hidden.
         modMain.MakeToolbar(tbarMain, modMain.tbarType.choice)

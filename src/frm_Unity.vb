@@ -55,7 +55,7 @@ Public Class frm_Unity
         End Get
     End Property
 
-    Private Sub frm_Articles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Unity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MakeToolbar(tbarMain, tbarType.dialog)
 
         ' Startmaske vorbereiten
