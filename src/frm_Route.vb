@@ -57,7 +57,7 @@ Public Class frm_Route
             rw = New Resco.Controls.Row(0, 1, 2)
             ' Available rows hold the name in field 0 and image index 19 in field 1, matching the
             ' text-then-image cells of ladvCategory.
-            rw(0) = rdr("fldCategoryName") : rw(1) = CInt(19)
+            rw(0) = rdr("fldCategoryName") : rw(1) = 19
             ladvCategory.DataRows.Add(rw)
         Loop
         rdr.Dispose()
@@ -70,7 +70,7 @@ Public Class frm_Route
             rw = New Resco.Controls.Row(0, 1, 2)
             ' Ordered rows reverse the fields: image index 17 in field 0 and the name in field 1,
             ' matching ladvCatSort's image-then-text cells.
-            rw(0) = CInt(17) : rw(1) = rdr("fldCat")
+            rw(0) = 17 : rw(1) = rdr("fldCat")
             ladvCatSort.DataRows.Add(rw)
         Loop
 
@@ -154,7 +154,7 @@ Public Class frm_Route
         End With
 
         CType(ladvHelp.Templates(0).CellTemplates(0), Resco.Controls.ImageCell).ImageList = _
-            CType(frmMain.lstimg16, ImageList)
+            frmMain.lstimg16
 
     End Sub
 
@@ -177,7 +177,7 @@ Public Class frm_Route
 
         ' These are positional indices into frmMain.lstimg16, so that list's order must stay
         ' fixed.
-        With CType(frmMain.lstimg16, ImageList)
+        With frmMain.lstimg16
             cmdDownAll.Image = .Images(18)
             cmdUpAll.Image = .Images(16)
             cmdSortUp.Image = .Images(20)
@@ -187,13 +187,13 @@ Public Class frm_Route
 
         ' The icon cells need this image list before rows with image indices 17 and 19 can draw.
         CType(ladvCategory.Templates(0).CellTemplates(1), Resco.Controls.ImageCell).ImageList = _
-            CType(frmMain.lstimg16, ImageList)
+            frmMain.lstimg16
         CType(ladvCategory.Templates(1).CellTemplates(1), Resco.Controls.ImageCell).ImageList = _
-            CType(frmMain.lstimg16, ImageList)
+            frmMain.lstimg16
         CType(ladvCatSort.Templates(0).CellTemplates(0), Resco.Controls.ImageCell).ImageList = _
-            CType(frmMain.lstimg16, ImageList)
+            frmMain.lstimg16
         CType(ladvCatSort.Templates(1).CellTemplates(0), Resco.Controls.ImageCell).ImageList = _
-            CType(frmMain.lstimg16, ImageList)
+            frmMain.lstimg16
 
         pnlHeaderHelp.BackColor = wkMenuBackColor
         ladvHelp.BackColor = wkBackColor
@@ -252,7 +252,7 @@ Public Class frm_Route
         ' Only a click on the image cell (index 1) moves the category to the ordered list.
         If e.CellIndex = 1 Then
             Dim rw As New Resco.Controls.Row(0, 1, 2)
-            rw(0) = CInt(17) : rw(1) = e.DataRow(0)
+            rw(0) = 17 : rw(1) = e.DataRow(0)
             ' The category goes in directly after the selected row in the ordered list.
             ladvCatSort.InsertRow(rw, ladvCatSort.DataRows.IndexOf(ladvCatSort.SelectedRow) + 1)
             ladvCategory.DataRows.Remove(e.DataRow)
@@ -264,7 +264,7 @@ Public Class frm_Route
         ' Only a click on the image cell (index 0) sends the category back.
         If e.CellIndex = 0 Then
             Dim rw As New Resco.Controls.Row(0, 1, 2)
-            rw(1) = CInt(19) : rw(0) = e.DataRow(1)
+            rw(1) = 19 : rw(0) = e.DataRow(1)
             ' Returned categories are appended at the end, not re-sorted by name.
             ladvCategory.DataRows.Add(rw)
             ladvCatSort.DataRows.Remove(e.DataRow)
@@ -276,7 +276,7 @@ Public Class frm_Route
         Dim intIndex As Integer = ladvCatSort.DataRows.IndexOf(ladvCatSort.SelectedRow) + 1
         For Each rw In ladvCategory.DataRows
             rw1 = New Resco.Controls.Row(0, 1, 2)
-            rw1(0) = CType(17, Integer) : rw1(1) = rw(0)
+            rw1(0) = 17 : rw1(1) = rw(0)
             ladvCatSort.InsertRow(rw1, intIndex)
             intIndex += 1
         Next
@@ -289,7 +289,7 @@ Public Class frm_Route
         Dim rw, rw1 As Resco.Controls.Row
         For Each rw In ladvCatSort.DataRows
             rw1 = New Resco.Controls.Row(0, 1, 2)
-            rw1(1) = CType(19, Integer) : rw1(0) = rw(1)
+            rw1(1) = 19 : rw1(0) = rw(1)
             ladvCategory.DataRows.Add(rw1)
         Next
         ' The list is cleared after the loop for the same reason.
@@ -340,7 +340,7 @@ Public Class frm_Route
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' A new category only lands in the available list. It is not part of the saved order
             ' until moved across.
-            rw = New Resco.Controls.Row(0, 1, 2) : rw(1) = CInt(19) : rw(0) = frm.txtCatName.Text
+            rw = New Resco.Controls.Row(0, 1, 2) : rw(1) = 19 : rw(0) = frm.txtCatName.Text
             ladvCategory.DataRows.Add(rw)
         End If
         frm.Dispose()
