@@ -269,19 +269,6 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Function EscapeLikeValue(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            Select Case c
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(c).Append("]")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
-
     Private Function GetPrefMarketID() As String
         Dim drows() As DataRow
 

@@ -1274,8 +1274,7 @@ Public Class frm_List
                 swLoaded = False
                 DataView1 = New DataView
                 DataView1.Table = dset.Tables("tblArticles")
-                ' Brackets, * and % are put in brackets, so that they match as typed.
-                DataView1.RowFilter = "fldArticleName LIKE '" & System.Text.RegularExpressions.Regex.Replace(txtArtName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*'"
+                DataView1.RowFilter = "fldArticleName LIKE '" & EscapeLikeValue(txtArtName.Text.Replace("'", "''")) & "*'"
                 DataView1.Sort = "fldArticleName ASC"
                 lstArtSelection.DataSource = DataView1
                 lstArtSelection.DisplayMember = "fldArticleName"

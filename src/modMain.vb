@@ -113,6 +113,11 @@ Module modMain
 
     End Sub
 
+    ''' <summary>Puts [ ] * and % of a DataView LIKE value in brackets, so that they match as typed.</summary>
+    Public Function EscapeLikeValue(ByVal Value As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(Value, "[\[\]*%]", "[$0]")
+    End Function
+
     ''' <summary>
     ''' A new bitmap is returned; the source is only read.
     ''' </summary>
