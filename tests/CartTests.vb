@@ -160,9 +160,9 @@ Public Class CartTests
         Scalar("INSERT INTO tblCategory (fldCategoryName) VALUES ('Fruit')")
         Dim Rest As String = "", Moved As String = ""
         WhenShown(Of frm_Route)(Sub(dlg)
-                                    Rest = String.Join(" ", dlg.ladvCategory.DataRows.Cast(Of Row)().Select(Function(r) CStr(r(0))))
+                                    Rest = String.Join(" ", RowTexts(dlg.ladvCategory, 0))
                                     dlg.cmdDownAll.PerformClick()
-                                    Moved = String.Join(" ", dlg.ladvCatSort.DataRows.Cast(Of Row)().Select(Function(r) CStr(r(1))))
+                                    Moved = String.Join(" ", RowTexts(dlg.ladvCatSort, 1))
                                     dlg.Close()
                                 End Sub)
         frm.cmdNavigatorSet.PerformClick()

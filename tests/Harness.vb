@@ -86,6 +86,15 @@ Friend Module Harness
         Target.GetType.GetField(Name, AnyMember).SetValue(Target, Value)
     End Sub
 
+    ''' <summary>The text of one cell of each row.</summary>
+    Function RowTexts(ByVal List As AdvancedList, ByVal Cell As Integer) As String()
+        Dim Texts As New List(Of String)
+        For Each Row As Row In List.DataRows
+            Texts.Add(CStr(Row(Cell)))
+        Next
+        Return Texts.ToArray()
+    End Function
+
     ''' <summary>Clicks a toolbar button: every ButtonClick handler of the toolbar runs.</summary>
     Sub ClickToolbar(ByVal Bar As ToolBar, ByVal Index As Integer)
         GetType(ToolBar).GetMethod("OnButtonClick", AnyMember).Invoke(Bar, New Object() {New ToolBarButtonClickEventArgs(Bar.Buttons(Index))})

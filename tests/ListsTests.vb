@@ -348,12 +348,4 @@ Public Class ListsTests
         Next
         Return Nothing
     End Function
-
-    Private Function RowTexts(ByVal List As AdvancedList, ByVal Cell As Integer) As String()
-        Dim Texts As New List(Of String)
-        For Each Row As Row In List.DataRows
-            Texts.Add(CStr(Row(Cell)))
-        Next
-        Return Texts.ToArray()
-    End Function
 End Class
