@@ -79,7 +79,8 @@ Public Class frm_Settlement
                     txtMarket.Label = rsReader("fldMarket")
                     txtMarket.LabelAlignment = HorizontalAlignment.Left
                     txtMarket.LabelFont = New Font("Tahoma", 10, FontStyle.Bold)
-                    ' Headers use their own counter, tmpN, separate from the article index j.
+                    ' Headers and their fillers use their own counter, tmpN, and names of their
+                    ' own, so the article lookups by index j never find them.
                     txtMarket.Name = "txtMarket" & tmpN
                     txtMarket.TextFont = New Font("Tahoma", 9, FontStyle.Regular)
                     txtMarket.Text = ""
@@ -94,7 +95,7 @@ Public Class frm_Settlement
                     tmpFiller.ItemBorder = ItemBorder.None
                     tmpFiller.Label = ""
                     tmpFiller.LabelFont = New Font("Tahoma", 9, FontStyle.Regular)
-                    tmpFiller.Name = "Filler" & j
+                    tmpFiller.Name = "txtMarketFiller" & tmpN
                     tmpFiller.Enabled = False
                     tmpFiller.TextFont = New Font("Tahoma", 9, FontStyle.Regular)
                     .Items.Add(tmpFiller)

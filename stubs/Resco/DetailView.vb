@@ -543,10 +543,10 @@ Namespace Resco.Controls
             Me.view = view
         End Sub
 
-        ' The last item with that name, or Nothing.
+        ' The first item with that name, or Nothing.
         Default Public Overloads ReadOnly Property Item(name As String) As Item
             Get
-                For i As Integer = Count - 1 To 0 Step -1
+                For i As Integer = 0 To Count - 1
                     If Me(i).Name = name Then Return Me(i)
                 Next
                 Return Nothing
