@@ -168,9 +168,11 @@ Public Class frm_Settlement
             Try
                 ' AllowDecimalPoint permits no sign and no thousands separator, so an entry like
                 ' -1 is rejected. Convert.ToBoolean on a Decimal is True for any non-zero value,
-                ' so Tag gets the database form only for non-zero entries.
+                ' which Tag gets in the database form; 0 (not bought) is stored as 0.
                 If Convert.ToBoolean(Decimal.Parse(detViewSettlement.Items("txtQty" & tmpLaufv).Value, Globalization.NumberStyles.AllowDecimalPoint)) Then
                     Me.detViewSettlement.Items("txtQty" & tmpLaufv).Tag = DBaseHandling.MakeDBMoney(detViewSettlement.Items("txtQty" & tmpLaufv).Value)
+                Else
+                    Me.detViewSettlement.Items("txtQty" & tmpLaufv).Tag = "0"
                 End If
             Catch exr As Exception
                 With int_pW_LanguageText
@@ -213,13 +215,18 @@ Public Class frm_Settlement
                 ' Update ListContent
                 sqlQry = "UPDATE tblListContent SET fldBilled = 1, fldQuantity = "
                 sqlQry = sqlQry & Me.detViewSettlement.Items("txtQty" & tmpLaufv).Tag
-                ' The stored price is a unit price: a total of 3.00 for quantity 2 gives 1.50.
-                sqlQry = sqlQry & ", fldPrice = " & DBaseHandling.MakeDBMoney(CDbl(detViewSettlement.Items("txtPriceTotal" & tmpLaufv).Text) / CDbl(detViewSettlement.Items("txtQty" & tmpLaufv).Text))
+                ' The stored price is a unit price: a total of 3.00 for quantity 2 gives 1.50. An
+                ' article left at quantity 0 was not bought: it keeps its price, and the price
+                ' updates below skip it.
+                If CDbl(detViewSettlement.Items("txtQty" & tmpLaufv).Text) <> 0 Then
+                    sqlQry = sqlQry & ", fldPrice = " & DBaseHandling.MakeDBMoney(CDbl(detViewSettlement.Items("txtPriceTotal" & tmpLaufv).Text) / CDbl(detViewSettlement.Items("txtQty" & tmpLaufv).Text))
+                End If
                 sqlQry = sqlQry & ", fldTimeStamp = GetDate(), fldSynced = 0"
                 sqlQry = sqlQry & " WHERE fldArt = '" & detViewSettlement.Items("cbxPriceType" & tmpLaufv).Label.Replace("'", "''")
                 sqlQry = sqlQry & "' AND fldListGuid = '" & Replace(Me.strUID, "'", "''") & "'"
                 tmpCmd.CommandText = sqlQry
                 tmpCmd.ExecuteNonQuery()
+                If CDbl(detViewSettlement.Items("txtQty" & tmpLaufv).Text) = 0 Then Continue For
 
                 ' Preis wird immer aktualisiert
                 If CType(detViewSettlement.Items("cbxPriceType" & tmpLaufv), ItemComboBox).SelectedIndex = 0 Then
@@ -259,7 +266,7 @@ Public Class frm_Settlement
                                 sqlQry = "Update tblArticle SET "
                                 sqlQry = sqlQry & "fldPrefMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum) & ", "
                                 sqlQry = sqlQry & "fldBestMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum)
-                            ElseIf DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False).ToString > tmpISOTotalSum.ToString Then
+                            ElseIf CDbl(DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False)) > CDbl(tmpISOTotalSum) Then
                                 sqlQry = "Update tblArticle SET "
                                 sqlQry = sqlQry & "fldBestMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum) & ", "
                                 sqlQry = sqlQry & "fldBestMarket = '" & detViewSettlement.Items("cbxPriceType" & tmpLaufv).Tag.ToString.Replace("'", "''") & "'"
@@ -271,7 +278,7 @@ Public Class frm_Settlement
                             If tmpDataReader("fldPrefMarket") = detViewSettlement.Items("cbxPriceType" & tmpLaufv).Tag Then
                                 sqlQry = "Update tblArticle SET "
                                 sqlQry = sqlQry & "fldPrefMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum)
-                                If DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False).ToString > tmpISOTotalSum.ToString Then
+                                If CDbl(DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False)) > CDbl(tmpISOTotalSum) Then
                                     sqlQry = sqlQry & ", fldBestMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum) & ", "
                                     sqlQry = sqlQry & "fldBestMarket = fldPrefMarket"
                                 End If
@@ -282,7 +289,7 @@ Public Class frm_Settlement
                             ' higher. Otherwise best falls back to the preferred shop and its
                             ' price.
                             If tmpDataReader("fldBestMarket") = detViewSettlement.Items("cbxPriceType" & tmpLaufv).Tag Then
-                                If DBaseHandling.GetLocalMoney(tmpDataReader("fldPrefMarketPrice").ToString, False, True, False).ToString > tmpISOTotalSum.ToString Then
+                                If CDbl(DBaseHandling.GetLocalMoney(tmpDataReader("fldPrefMarketPrice").ToString, False, True, False)) > CDbl(tmpISOTotalSum) Then
                                     sqlQry = "Update tblArticle SET "
                                     sqlQry = sqlQry & "fldBestMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum)
                                 Else
@@ -290,7 +297,7 @@ Public Class frm_Settlement
                                     sqlQry = sqlQry & "fldBestMarketPrice = fldPrefMarketPrice, "
                                     sqlQry = sqlQry & "fldBestMarket = fldPrefMarket"
                                 End If
-                            ElseIf DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False).ToString > tmpISOTotalSum.ToString Then
+                            ElseIf CDbl(DBaseHandling.GetLocalMoney(tmpDataReader("fldBestMarketPrice").ToString, False, True, False)) > CDbl(tmpISOTotalSum) Then
                                 sqlQry = "Update tblArticle SET "
                                 sqlQry = sqlQry & "fldBestMarketPrice = " & DBaseHandling.MakeDBMoney(tmpISOTotalSum) & ", "
                                 sqlQry = sqlQry & "fldBestMarket = '" & detViewSettlement.Items("cbxPriceType" & tmpLaufv).Tag.ToString.Replace("'", "''") & "'"
@@ -333,9 +340,11 @@ Public Class frm_Settlement
             tmpTrans.Rollback()
             tmpTrans.Dispose()
             tmpCmd.Dispose()
-            tmpCmd2.Dispose()
-            tmpDataReader.Close()
-            tmpDataReader.Dispose()
+            If tmpCmd2 IsNot Nothing Then tmpCmd2.Dispose()
+            If tmpDataReader IsNot Nothing Then
+                tmpDataReader.Close()
+                tmpDataReader.Dispose()
+            End If
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             Return False
         End Try
