@@ -169,7 +169,7 @@ Public Class frm_Import
                     For Each dataRow In ladvCatSort.DataRows
                         sqlstr = "INSERT INTO tblCategory (fldCategoryName, fldCategoryDescr) VALUES ("
                         sqlstr &= "@Name, '" & "Imported" & "')"
-                        cmdSQL = New SqlCeCommand(sqlstr, intConDatabase)
+                        cmdSQL = New SqlCeCommand(sqlstr, intConDatabase, ceTrans)
                         cmdSQL.Parameters.Add(New SqlCeParameter("@Name", dataRow.Item(1).ToString))
                         cmdSQL.ExecuteNonQuery()
                     Next
@@ -181,7 +181,7 @@ Public Class frm_Import
                         sqlstr = "INSERT INTO tblUnity (fldUnityName, fldUnityDescr) VALUES ("
                         sqlstr &= "@Name, "
                         sqlstr &= "@Descr)"
-                        cmdSQL = New SqlCeCommand(sqlstr, intConDatabase)
+                        cmdSQL = New SqlCeCommand(sqlstr, intConDatabase, ceTrans)
                         ' Name from hidden cell 2, description from the shown cell 1, matching the
                         ' split in LoadData.
                         cmdSQL.Parameters.Add(New SqlCeParameter("@Name", dataRow.Item(2).ToString))

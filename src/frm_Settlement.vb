@@ -199,7 +199,7 @@ Public Class frm_Settlement
             Dim sqlQry As String
             Dim tmpISOTotalSum As String
             sqlQry = "SELECT fldShopDate FROM tblLists WHERE fldListGuid = '" & Replace(Me.strUID, "'", "''") & "'"
-            tmpCmd = New SqlCeCommand(sqlQry, intConDatabase)
+            tmpCmd = New SqlCeCommand(sqlQry, intConDatabase, tmpTrans)
             Dim tmpShopDate As String = tmpCmd.ExecuteScalar.ToString
             ' MakeFav stores SqlDateTime.MinValue as the shop date of a favourite, so that value
             ' means no shop date and statistics fall back to today. Otherwise only the date part
@@ -251,7 +251,7 @@ Public Class frm_Settlement
                 If CType(detViewSettlement.Items("cbxPriceType" & tmpLaufv), ItemComboBox).SelectedIndex = 0 Then
                     sqlQry = "SELECT * FROM tblArticle WHERE fldArticleName = '"
                     sqlQry = sqlQry & detViewSettlement.Items("cbxPriceType" & tmpLaufv).Label.Replace("'", "''") & "'"
-                    tmpCmd2 = New SqlCeCommand(sqlQry, intConDatabase)
+                    tmpCmd2 = New SqlCeCommand(sqlQry, intConDatabase, tmpTrans)
                     tmpDataReader = tmpCmd2.ExecuteReader()
                     tmpISOTotalSum = DBaseHandling.GetLocalMoney(CDbl(detViewSettlement.Items("txtPriceTotal" & tmpLaufv).Text) / CDbl(detViewSettlement.Items("txtQty" & tmpLaufv).Text), False, True, False)
 
@@ -368,7 +368,7 @@ Public Class frm_Settlement
                 sqlQery = sqlQery & ", fldTimeStamp = GetDate(), fldSynced = 0 WHERE fldYear = " & Me.statDate.Year
                 sqlQery = sqlQery & " AND fldMonth = " & Me.statDate.Month
                 sqlQery = sqlQery & " AND fldCat = '" & Me.detViewSettlement.Items("Filler" & i).Tag.ToString.Replace("'", "''") & "'"
-                tmpCMD = New SqlCeCommand(sqlQery, intConDatabase)
+                tmpCMD = New SqlCeCommand(sqlQery, intConDatabase, tmpTrans)
                 tmpDatReader = tmpCMD.ExecuteReader()
                 ' The update runs through ExecuteReader to get RecordsAffected. Zero means there
                 ' is no row yet for this category and month, so one is inserted with this
@@ -386,7 +386,7 @@ Public Class frm_Settlement
             Next
             ' Delete ListContent
             sqlQery = "DELETE FROM tblListContent WHERE fldListGuid = '" & Replace(Me.strUID, "'", "''") & "'"
-            tmpCMD = New SqlCeCommand(sqlQery, intConDatabase)
+            tmpCMD = New SqlCeCommand(sqlQery, intConDatabase, tmpTrans)
             tmpCMD.ExecuteNonQuery()
             ' Delete List
             sqlQery = "DELETE FROM tblLists WHERE fldListGuid = '" & Replace(Me.strUID, "'", "''") & "'"
@@ -440,7 +440,7 @@ Public Class frm_Settlement
                 sqlQery = sqlQery & ", fldTimeStamp = GetDate(), fldSynced = 0 WHERE fldYear = " & Me.statDate.Year
                 sqlQery = sqlQery & " AND fldMonth = " & Me.statDate.Month
                 sqlQery = sqlQery & " AND fldCat = '" & Me.detViewSettlement.Items("Filler" & i).Tag.ToString.Replace("'", "''") & "'"
-                tmpCMD = New SqlCeCommand(sqlQery, intConDatabase)
+                tmpCMD = New SqlCeCommand(sqlQery, intConDatabase, tmpTrans)
                 tmpDatReader = tmpCMD.ExecuteReader()
                 If tmpDatReader.RecordsAffected = 0 Then
                     sqlQery = "INSERT INTO tblStatistics (fldCat, fldSumCat, fldYear, fldMonth) VALUES ('"
@@ -458,7 +458,7 @@ Public Class frm_Settlement
             ' The list is kept as a favourite: its lines become unbilled again. Below, its shop
             ' date is set to SqlDateTime.MinValue, which SaveData reads as no shop date when the
             ' list is settled next time.
-            tmpCMD = New SqlCeCommand(sqlQery, intConDatabase)
+            tmpCMD = New SqlCeCommand(sqlQery, intConDatabase, tmpTrans)
             tmpCMD.ExecuteNonQuery()
             ' Update List
             sqlQery = "UPDATE tblLists SET fldFavList = 1, fldSynced = 0, " & _
